@@ -534,8 +534,8 @@ Partial Public Class ctlSearch
                 objVolumeTo = objVolume
             End If
 
-            intRange(0) = objVolumeFrom.TotalIndex
-            intRange(1) = objVolumeTo.TotalIndex
+            intRange(0) = objVolumeFrom(0)
+            intRange(1) = objVolumeTo(1)
 
             strRangeCaption(0) = objVolumeFrom.VolCaption
             strRangeCaption(1) = objVolumeTo.VolCaption
@@ -564,8 +564,8 @@ Partial Public Class ctlSearch
                 strRangeCaption(1) = strRangeEnd
             End If
 
-            intRange(0) = objPubMonthFrom.TotalIndex
-            intRange(1) = objPubMonthTo.TotalIndex
+            intRange(0) = objPubMonthFrom(0)
+            intRange(1) = objPubMonthTo(1)
 
             objCriteria.SetRange(intRange, 1, strRangeCaption)
 

@@ -111,15 +111,15 @@ Public Class ctlSearchResult
     End Sub
 
     Public Sub SetView(ByVal objViewSetting As clsViewSetting)
-        grdSearchResult.Cols(0).Visible = objViewSetting.Index
-        grdSearchResult.Cols(1).Visible = objViewSetting.TopicNo
-        grdSearchResult.Cols(2).Visible = objViewSetting.CustomID
-        grdSearchResult.Cols(3).Visible = objViewSetting.Term
-        grdSearchResult.Cols(4).Visible = objViewSetting.Author
-        grdSearchResult.Cols(5).Visible = objViewSetting.Category
-        grdSearchResult.Cols(6).Visible = objViewSetting.Title
-        grdSearchResult.Cols(7).Visible = objViewSetting.Keyword
-        grdSearchResult.Cols(8).Visible = objViewSetting.ThumbNail
+        grdSearchResult.Cols(0).Visible = objViewSetting.ResultViewItems(0)
+        grdSearchResult.Cols(1).Visible = objViewSetting.ResultViewItems(1)
+        grdSearchResult.Cols(2).Visible = objViewSetting.ResultViewItems(2)
+        grdSearchResult.Cols(3).Visible = objViewSetting.ResultViewItems(3)
+        grdSearchResult.Cols(4).Visible = objViewSetting.ResultViewItems(4)
+        grdSearchResult.Cols(5).Visible = objViewSetting.ResultViewItems(5)
+        grdSearchResult.Cols(6).Visible = objViewSetting.ResultViewItems(6)
+        grdSearchResult.Cols(7).Visible = objViewSetting.ResultViewItems(7)
+        grdSearchResult.Cols(8).Visible = objViewSetting.ResultViewItems(8)
 
         btnPageNext.Text = "次の" & CStr(objViewSetting.ResultRecCountInPage) & "件"
         btnPagePrev.Text = "前の" & CStr(objViewSetting.ResultRecCountInPage) & "件"

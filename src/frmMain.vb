@@ -103,7 +103,7 @@ Public Class frmMain
         Me.Cursor = Cursors.WaitCursor
         Dim intTopicNos() As Integer
 
-        intTopicNos = GetContTopicNoArrayByFreeWordsDemo(objCriteria)
+        intTopicNos = Evrevex.GetContTopicNoArrayByFreeWordsDemo(objCriteria)
 
         ' With no hits, the search panel stays visible.
         If intTopicNos.Length = 0 Then
@@ -128,7 +128,7 @@ Public Class frmMain
 
     Private Sub ctlSearchResult_ShowImageRequest(ByVal objCont As clsContents) Handles ctlSearchResult.ShowImageRequest
         Dim objPage As clsPage
-        objPage = GetPage(objCont.PageTopicNo)
+        objPage = Evrevex.GetPage(objCont.PageTopicNo)
         ShowImage(objCont.VolID, objPage.ImageNoNumeric)
     End Sub
     Private Sub ctlSearchResult_SettingButtonClicked() Handles ctlSearchResult.SettingButtonClicked
@@ -225,7 +225,7 @@ Public Class frmMain
     Private Function GetFirstPageInDemo(ByVal ImageFile As String, ByVal InitPage As Integer) As Integer
 
         Dim sdc As New clsScrambledImage
-        sdc.SetProductKey("PRODUCT-KEY")
+        sdc.SetProductKey(PRODUCT_KEY)
         sdc.SetScrambledImage(ImageFile)
         Dim i As Integer
         For i = InitPage To sdc.ImageCount

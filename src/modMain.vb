@@ -52,6 +52,18 @@ Module modMain
     ''' </summary>
     Public gintSlideShowInterval As Integer = 5
 
+    ' Sort order of a grid column: 1 means the next click sorts ascending, 0 descending.
+    Public Enum FlexGridSortOrder
+        Desc = 0
+        Asc = 1
+    End Enum
+
+    ' Columns of the search history grid: ImageFileOK is never sorted, Intent is selected after a sort.
+    Public Enum C1FlexGrid_COL_SEARCH_HIS
+        Intent = 0
+        ImageFileOK = 5
+    End Enum
+
     Public SplashForm As frmSplash
     Public SplashStartTime As Date
 

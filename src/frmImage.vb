@@ -230,7 +230,7 @@ Public Class frmImage
 
         'サムネイルパネルのコントロールの初期化
         mobjScrambledImage = New clsScrambledImage
-        mobjScrambledImage.SetProductKey("PRODUCT_KEY_PLACEHOLDER")
+        mobjScrambledImage.SetProductKey(PRODUCT_KEY)
 
         'JPEG縮小表示機能に必要 2001.04.03
         mstrLeadToolsImageFilter = IO.Path.Combine(Application.StartupPath, "ImageFilter")

@@ -233,6 +233,7 @@ Namespace Leadtools.WinForms
         Protected Overrides Sub OnMouseUp(e As MouseEventArgs)
             If mDragging AndAlso e.Button = MouseButtons.Left Then
                 mDragging = False
+                Capture = False ' so a message box the handler shows gets the mouse
                 Invalidate()
                 If InteractiveMode = RasterViewerInteractiveMode.ZoomTo AndAlso mZoomRect.Width > 0 AndAlso mZoomRect.Height > 0 Then ZoomTo(mZoomRect)
             End If

@@ -1,0 +1,16 @@
+' The start job: InitializeApp and frmMain as Sub Main joins them.
+Public Class StartTests
+
+    <Fact>
+    Public Sub MainWindowComesUpWithTheShippedData()
+        Dim frm As frmMain = TestApp.OpenMainForm()
+
+        ' Categories in the search tab (after 【指定なし】), issues in the issue grid.
+        Assert.Equal(7, frm.ctlSearch.cmbCategory.Items.Count)
+        Assert.Equal("190", CStr(frm.ctlContents.grdVols(1, 8)))
+        Assert.True(frm.ctlSearch.Visible)
+        Assert.False(frm.ctlSearchResult.Visible)
+        frm.Close()
+    End Sub
+
+End Class

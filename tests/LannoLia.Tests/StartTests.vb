@@ -13,4 +13,17 @@ Public Class StartTests
         frm.Close()
     End Sub
 
+    <Fact>
+    Public Sub BadStoredSettingIsAnInitializationError()
+        SaveRegValueString("SlideShowInterval", "abc")
+        Try
+            Dim rtn As Integer
+            Dim msgs = TestApp.CollectMessages(Sub() rtn = InitializeApp())
+            Assert.Equal(1, rtn)
+            Assert.Contains("ErrLoc=4", Assert.Single(msgs))
+        Finally
+            SaveRegValueInt("SlideShowInterval", 5)
+        End Try
+    End Sub
+
 End Class

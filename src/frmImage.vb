@@ -471,6 +471,7 @@ Public Class frmImage
     Private Sub ledImage_MouseUp(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles ledImage.MouseUp
 
         Dim fltOldXTf As Single
+        Dim fltOldYTf As Single
 
         If e.Button <> MouseButtons.Left Then Exit Sub
         '
@@ -484,6 +485,7 @@ Public Class frmImage
                 ' the size currently on screen. Each click adds 0.1, capped at ZOOM_MAX. For
                 ' example, 3.95 becomes 4.0.
                 fltOldXTf = ledImage.CurrentXScaleFactor
+                fltOldYTf = ledImage.CurrentYScaleFactor
                 ledImage.SizeMode = Leadtools.WinForms.RasterViewerSizeMode.Normal
                 If fltOldXTf + ZOOM_FACTOR < ZOOM_MAX Then
                     ledImage.ScaleFactor = fltOldXTf + ZOOM_FACTOR
@@ -491,11 +493,11 @@ Public Class frmImage
                     ledImage.ScaleFactor = ZOOM_MAX
                 End If
 
-                ' Scales the clicked X position by new scale / old scale, then converts it back to
+                ' Scales the clicked X and Y by the new / old scale of each, then converts them back to
                 ' control coordinates. For example, 200 pixels into the image at 1.0 becomes 220
                 ' at 1.1.
                 mMousePoint.X = CInt(CSng(mMousePoint.X * (ledImage.CurrentXScaleFactor / fltOldXTf) + ledImage.PhysicalViewRectangle.X))
-                mMousePoint.Y = CInt(CSng(mMousePoint.Y * (ledImage.CurrentYScaleFactor / fltOldXTf) + ledImage.PhysicalViewRectangle.Y))
+                mMousePoint.Y = CInt(CSng(mMousePoint.Y * (ledImage.CurrentYScaleFactor / fltOldYTf) + ledImage.PhysicalViewRectangle.Y))
                 ledImage.CenterAtPoint(mMousePoint)
                 ledImage.EndUpdate()
 
@@ -504,6 +506,7 @@ Public Class frmImage
             Case enumMouseMode.ZOOM_OUT
                 ledImage.BeginUpdate()
                 fltOldXTf = ledImage.CurrentXScaleFactor
+                fltOldYTf = ledImage.CurrentYScaleFactor
                 ledImage.SizeMode = Leadtools.WinForms.RasterViewerSizeMode.Normal
                 If fltOldXTf - ZOOM_FACTOR > ZOOM_MIN Then
                     ledImage.ScaleFactor = fltOldXTf - ZOOM_FACTOR
@@ -512,7 +515,7 @@ Public Class frmImage
                 End If
 
                 mMousePoint.X = CInt(CSng(mMousePoint.X * (ledImage.CurrentXScaleFactor / fltOldXTf) + ledImage.PhysicalViewRectangle.X))
-                mMousePoint.Y = CInt(CSng(mMousePoint.Y * (ledImage.CurrentYScaleFactor / fltOldXTf) + ledImage.PhysicalViewRectangle.Y))
+                mMousePoint.Y = CInt(CSng(mMousePoint.Y * (ledImage.CurrentYScaleFactor / fltOldYTf) + ledImage.PhysicalViewRectangle.Y))
                 ledImage.CenterAtPoint(mMousePoint)
                 ledImage.EndUpdate()
 

@@ -504,6 +504,9 @@ Partial Public Class ctlSearch
         cmbPubYear(0).SelectedIndex = 0
         cmbCalender(1).SelectedIndex = 0
         cmbPubYear(1).SelectedIndex = cmbPubYear(1).Items.Count - 1
+        ' A year left unchanged raises no event, so its months are set back here.
+        cmbPubMonth(0).SelectedIndex = 0
+        cmbPubMonth(1).SelectedIndex = cmbPubMonth(1).Items.Count - 1
 
     End Sub
 

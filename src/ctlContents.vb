@@ -823,7 +823,7 @@ Public Class ctlContents
 
         Vols = GetVolsFromCaption(caption)
 
-        If Vols.Length = 1 Then
+        If Vols.Length > 0 Then
 
             strVolID = GetVolIDFromCaption(Vols(0))
 

@@ -249,14 +249,16 @@ Namespace C1.Win.C1FlexGrid
         End Sub
     End Class
 
-    Public Class RowCollection
-        Private ReadOnly mGrid As C1FlexGrid
-        Private mFixed As Integer = 1
+    ' What rows and columns share: the list the grid keeps, and its fixed and frozen counts.
+    Public MustInherit Class GridItemCollection(Of T)
+        Protected ReadOnly mGrid As C1FlexGrid
+        Protected mFixed As Integer
         Private mFrozen As Integer
-        Friend ReadOnly List As New List(Of Row)
+        Friend ReadOnly List As New List(Of T)
+        Private ReadOnly mMake As Func(Of T)
 
-        Friend Sub New(ByVal grid As C1FlexGrid)
-            mGrid = grid
+        Friend Sub New(ByVal grid As C1FlexGrid, ByVal fixed As Integer, ByVal make As Func(Of T))
+            mGrid = grid : mFixed = fixed : mMake = make
         End Sub
 
         Public Property Count As Integer
@@ -265,7 +267,7 @@ Namespace C1.Win.C1FlexGrid
             End Get
             Set(ByVal value As Integer)
                 While List.Count < value
-                    List.Add(New Row(mGrid))
+                    List.Add(mMake())
                 End While
                 If List.Count > value Then List.RemoveRange(value, List.Count - value)
                 mGrid.Changed()
@@ -290,11 +292,20 @@ Namespace C1.Win.C1FlexGrid
             End Set
         End Property
 
-        Default Public ReadOnly Property Item(ByVal index As Integer) As Row
+        Default Public ReadOnly Property Item(ByVal index As Integer) As T
             Get
                 Return List(index)
             End Get
         End Property
+    End Class
+
+    Public Class RowCollection
+        Inherits GridItemCollection(Of Row)
+
+        Friend Sub New(ByVal grid As C1FlexGrid)
+            MyBase.New(grid, 1, Function() New Row(grid))
+        End Sub
+
 
         Public Function Add() As Row
             Return Insert(List.Count)
@@ -392,52 +403,13 @@ Namespace C1.Win.C1FlexGrid
     End Class
 
     Public Class ColumnCollection
-        Private ReadOnly mGrid As C1FlexGrid
-        Private mFixed As Integer
-        Private mFrozen As Integer
-        Friend ReadOnly List As New List(Of Column)
+        Inherits GridItemCollection(Of Column)
         Public Property MinSize As Integer
 
         Friend Sub New(ByVal grid As C1FlexGrid)
-            mGrid = grid
+            MyBase.New(grid, 0, Function() New Column(grid))
         End Sub
 
-        Public Property Count As Integer
-            Get
-                Return List.Count
-            End Get
-            Set(ByVal value As Integer)
-                While List.Count < value
-                    List.Add(New Column(mGrid))
-                End While
-                If List.Count > value Then List.RemoveRange(value, List.Count - value)
-                mGrid.Changed()
-            End Set
-        End Property
-
-        Public Property Fixed As Integer
-            Get
-                Return mFixed
-            End Get
-            Set(ByVal value As Integer)
-                mFixed = value : mGrid.Changed()
-            End Set
-        End Property
-
-        Public Property Frozen As Integer
-            Get
-                Return mFrozen
-            End Get
-            Set(ByVal value As Integer)
-                mFrozen = value : mGrid.Changed()
-            End Set
-        End Property
-
-        Default Public ReadOnly Property Item(ByVal index As Integer) As Column
-            Get
-                Return List(index)
-            End Get
-        End Property
     End Class
 
 End Namespace

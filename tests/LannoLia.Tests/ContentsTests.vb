@@ -1,25 +1,7 @@
-Imports System.Reflection
-Imports System.Linq
-Imports Microsoft.Win32
-Imports C1.Win.C1FlexGrid
-
 ' The issues tab (ctlContents as frmMain joins it), the view settings dialog, and the settings kept
 ' in the registry at exit. Each test starts and ends with no saved settings.
 Public Class ContentsTests
-    Implements IDisposable
-
-    Private Const REG_KEY As String = "Software\TelsaTra\LannoLia"
-    Private frm As frmMain
-
-    Public Sub New()
-        Registry.CurrentUser.DeleteSubKeyTree(REG_KEY, False)
-    End Sub
-
-    Public Sub Dispose() Implements IDisposable.Dispose
-        If ImageForm IsNot Nothing Then ImageForm.Dispose()
-        If frm IsNot Nothing AndAlso Not frm.IsDisposed Then frm.Close()
-        Registry.CurrentUser.DeleteSubKeyTree(REG_KEY, False)
-    End Sub
+    Inherits ProgramTest
 
     Private Function OpenContentsTab() As ctlContents
         frm = TestApp.OpenMainForm()

@@ -1,26 +1,8 @@
-Imports System.IO
-Imports System.Linq
-Imports System.Reflection
-Imports Microsoft.Win32
-
 ' The image window (frmImage as frmMain opens it), its contents dialog, its page and zoom rules,
 ' the slide-show interval check, and clsScrambledImage's header check and block restore. Each
 ' test starts and ends with no saved settings.
 Public Class ImageTests
-    Implements IDisposable
-
-    Private Const REG_KEY As String = "Software\TelsaTra\LannoLia"
-    Private frm As frmMain
-
-    Public Sub New()
-        Registry.CurrentUser.DeleteSubKeyTree(REG_KEY, False)
-    End Sub
-
-    Public Sub Dispose() Implements IDisposable.Dispose
-        If ImageForm IsNot Nothing AndAlso Not ImageForm.IsDisposed Then ImageForm.Close()
-        If frm IsNot Nothing AndAlso Not frm.IsDisposed Then frm.Close()
-        Registry.CurrentUser.DeleteSubKeyTree(REG_KEY, False)
-    End Sub
+    Inherits ProgramTest
 
     ' A page request as the main window makes it (search result, article list, issue grid).
     Private Function OpenImage(ByVal volID As String, ByVal page As Integer) As frmImage

@@ -1,5 +1,3 @@
-Imports System.Linq
-
 ' The free-word search job: the criteria of ctlSearch, frmMain's search through Evrevex, the
 ' results in ctlSearchResult, and a result's page opened in the image window.
 Public Class SearchTests

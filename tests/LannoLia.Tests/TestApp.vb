@@ -41,3 +41,22 @@ Public Module TestApp
     End Sub
 
 End Module
+
+' A test class that starts and ends with no saved settings, and closes the windows it opened.
+Public MustInherit Class ProgramTest
+    Implements IDisposable
+
+    Protected Const REG_KEY As String = "Software\TelsaTra\LannoLia"
+    Protected frm As frmMain
+
+    Public Sub New()
+        Registry.CurrentUser.DeleteSubKeyTree(REG_KEY, False)
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        If ImageForm IsNot Nothing AndAlso Not ImageForm.IsDisposed Then ImageForm.Close()
+        If frm IsNot Nothing AndAlso Not frm.IsDisposed Then frm.Close()
+        Registry.CurrentUser.DeleteSubKeyTree(REG_KEY, False)
+    End Sub
+
+End Class

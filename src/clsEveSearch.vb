@@ -421,7 +421,8 @@ Public Class clsCriteria
 			Formalize = buf
 		End If
 
-		ret = TpZenYosokuToSeion(Formalize & vbNullChar)
+		Formalize = Formalize & vbNullChar & Space(1024)
+		ret = TpZenYosokuToSeion(Formalize)
 		pos = InStr(1, Formalize, vbNullChar)
 		If pos > 0 Then
 			Formalize = Formalize.Substring(0, pos - 1)

@@ -58,8 +58,8 @@ static void convert(char *s, const unsigned short table[][2])
 }
 
 /* Mono copies a ByVal String argument back after the call by reading as many bytes as the
-   string had characters, and throws when that cuts a multi-byte character. Both callers
-   pass a temporary (Formalize & vbNullChar), so such a string is cleared to NULs once used. */
+   string had characters, and throws when that cuts a multi-byte character. The input of
+   TpZenDakuonToSeion is a temporary (Formalize & vbNullChar), so it is cleared to NULs once used. */
 static void clear_if_multibyte(char *s)
 {
     char *p;
@@ -76,11 +76,10 @@ short TpZenDakuonToSeion(char *Inl, char *Out)
     return 0;
 }
 
-/* Turns small kana into full-size ones (ャ to ヤ, ッ to ツ) in place; under Mono the result
-   cannot come back to the caller when it holds multi-byte characters (see above). */
+/* Turns small kana into full-size ones (ャ to ヤ, ッ to ツ) in place. The caller pads the
+   text with spaces after its NUL, so that Mono's copy back (see above) takes it whole. */
 short TpZenYosokuToSeion(char *IO)
 {
     convert(IO, yosoku);
-    clear_if_multibyte(IO);
     return 0;
 }

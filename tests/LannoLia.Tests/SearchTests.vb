@@ -57,11 +57,13 @@ Public Class SearchTests
         frm.Close()
     End Sub
 
-    ' Keywords (AND, OR), title, author and category over the whole range; an expected text that
-    ' is not a list is the message shown instead, with the search panel kept.
+    ' Keywords (AND, OR, small kana made full-size), title, author and category over the whole
+    ' range; an expected text that is not a list is the message shown instead, with the search
+    ' panel kept.
     <Theory>
     <InlineData("ラジオ zzz", False, "", "", 0, "条件を満たす検索結果はありません。")>
     <InlineData("ラジオ zzz", True, "", "", 0, "2,10,27,46,52")>
+    <InlineData("らじぉ", False, "", "", 0, "2,10,27,46,52")>
     <InlineData("", False, "随想", "", 0, "6,20,34,49,55")>
     <InlineData("", False, "", "みどり", 0, "5,19,32,48")>
     <InlineData("", False, "", "", 2, "5,11,19,26,32,39,48,54")>

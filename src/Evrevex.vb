@@ -198,7 +198,7 @@ Public Class Evrevex
             End If
             numAdd = GetAddressNumber(hSList, intTopicNo)
             ReDim vols(0 To numAdd - 1)
-            If GetAddress(hSList, intTopicNo, vols(0)) > 0 Then
+            If rtn > 0 AndAlso GetAddress(hSList, intTopicNo, vols(0)) > 0 Then
                 objCont.PageTopicNo = vols(0)
             End If
         End If
@@ -295,7 +295,7 @@ Public Class Evrevex
                     End If
                     buf = Space(objSListHeader.lReturnStringLength + 1)
                     If GetScrambledReturnString(hSList, i, buf, SCRUMBLE_KEY) > 0 Then
-                        objVol(1) = CInt(buf)
+                        objVol(1) = CInt(RemoveNull(buf))
                     End If
                     ' Keys run "VOL0001", "VOL0002" and so on, by segment number.
                     colAllVols.Add(objVol, "VOL" & Format(i, "0000"))
@@ -362,7 +362,7 @@ Public Class Evrevex
                     End If
                     buf = Space(objSListHeader.lReturnStringLength + 1)
                     If GetScrambledReturnString(hSList, i, buf, SCRUMBLE_KEY) > 0 Then
-                        objPubMonth(1) = CInt(buf)
+                        objPubMonth(1) = CInt(RemoveNull(buf))
                     End If
                     ' The key comes from the year-month field, so a repeated year-month value
                     ' makes Add throw.

@@ -104,6 +104,7 @@ Public Class frmPrintList
         pd.DefaultPageSettings.Margins = New Margins(PAPER_MARGIN_LEFT, PAPER_MARGIN_TOP, PAPER_MARGIN_RIGHT, PAPER_MARGIN_BOTTOM)
 
         pd.Print()
+        PrintFont.Dispose()
 
     End Sub
 
@@ -204,7 +205,9 @@ Public Class frmPrintList
             intNeedRows = 7 + objCont.PrintTitle.Length + objCont.PrintAuthor.Length
 
             '　残行数チェックここで行う
-            If intNeedRows >= intRemainRows Then Exit While
+            ' An entry that does not fit even an empty page is printed alone on its page, cut at
+            ' the bottom, so that printing moves on.
+            If intNeedRows >= intRemainRows AndAlso sglCurY > mActPrintArea.Y + msglRowHeight * 2 Then Exit While
 
             '　残行数の印字が必要行数以内であれば
             '　１件あたりの印刷データを出力

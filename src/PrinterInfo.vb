@@ -18,7 +18,7 @@ Public Class PrinterInfo
 
 	''' <summary>
 	''' Returns the printable area in hundredths of an inch: device units divided by pixels per
-	''' inch, times 100.
+	''' inch (across for X and width, down for Y and height), times 100.
 	''' </summary>
 	Public Shared Function GetActualPrintArea(ByVal g As Graphics) As RectangleF
 		Dim PrintArea As New RectangleF
@@ -30,9 +30,9 @@ Public Class PrinterInfo
 		' Integer / Integer gives a Double in VB, so nothing is truncated before the scaling.
 		' Example: an offset of 100 at 600 dpi gives 16.67.
 		PrintArea.X = (GetDeviceCaps(hdc.ToInt32(), PHYSICALOFFSETX) / PixelPerInch) * 100
-		PrintArea.Y = (GetDeviceCaps(hdc.ToInt32(), PHYSICALOFFSETY) / PixelPerInch) * 100
+		PrintArea.Y = (GetDeviceCaps(hdc.ToInt32(), PHYSICALOFFSETY) / GetDeviceCaps(hdc.ToInt32(), LOGPIXELSY)) * 100
 		PrintArea.Width = (GetDeviceCaps(hdc.ToInt32(), HORZRES) / PixelPerInch) * 100
-		PrintArea.Height = (GetDeviceCaps(hdc.ToInt32(), VERTRES) / PixelPerInch) * 100
+		PrintArea.Height = (GetDeviceCaps(hdc.ToInt32(), VERTRES) / GetDeviceCaps(hdc.ToInt32(), LOGPIXELSY)) * 100
 		' The HDC has to be released before the Graphics object is drawn on again.
 		g.ReleaseHdc(hdc)
 

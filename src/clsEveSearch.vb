@@ -84,17 +84,20 @@ Public Class clsDemoSearch
 
 		retAndCount = 0
 		reader = New System.IO.StreamReader(dataFile, System.Text.Encoding.Default)
-		While reader.Peek() >= 0
-			TopicNo = GetContTopicNo(reader.ReadLine(), objCriteria)
-			' -1 marks a rejected line, so an article number of 0 or below is never returned even
-			' when it is inside the range.
-			If TopicNo > 0 Then
-				retAndCount = retAndCount + 1
-				ReDim Preserve ret(0 To retAndCount - 1)
-				ret(retAndCount - 1) = TopicNo
-			End If
-		End While
-		reader.Close()
+		Try
+			While reader.Peek() >= 0
+				TopicNo = GetContTopicNo(reader.ReadLine(), objCriteria)
+				' -1 marks a rejected line, so an article number of 0 or below is never returned even
+				' when it is inside the range.
+				If TopicNo > 0 Then
+					retAndCount = retAndCount + 1
+					ReDim Preserve ret(0 To retAndCount - 1)
+					ret(retAndCount - 1) = TopicNo
+				End If
+			End While
+		Finally
+			reader.Close()
+		End Try
 		SearchDemo = ret
 	End Function
 

@@ -197,8 +197,8 @@ Public Class clsGrid
 			End If
 		Next
 		grd.Redraw = True
-		' Selects the first data row.
-		grd.Select(1, 0)
+		' Selects the first data row, where there is one.
+		If colConts.Count > 0 Then grd.Select(1, 0)
 
 	End Sub
 

@@ -259,7 +259,7 @@ Public Class clsPage
 		mcolUserMemoConts = New Collection
 
 		'記事数分、内容のContentsオブジェクトを生成
-		start = 1 : stp = mstrFieldValue(13)
+		start = 1 : stp = ContCountNumeric
 		For i = start To stp
 			' The key and the ContID are the same, so items can be looked up by ContID. Format
 			' pads to four digits: 12 gives "CONT0012".

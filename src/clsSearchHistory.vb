@@ -89,6 +89,8 @@ Public Class clsSearchHistory
 
         FF = FreeFile()
         strDatafile = mobjUserDataFile.GetNewUserDataFile(clsUserDataFile.enumUserDataFileType.SEARCH_HISTORY)
+        ' A save in the same second gets the same name, and Random mode never shortens a file.
+        File.Delete(strDatafile)
         FileOpen(FF, strDatafile, OpenMode.Random, OpenAccess.Write, , Len(sItem))
         For i = 1 To mcolItems.Count
             item = mcolItems(i)
@@ -108,7 +110,7 @@ Public Class clsSearchHistory
 
         ' Trimming runs only once Count has reached MaxCount.
         If mcolItems.Count > mintMaxCount - 1 Then
-            For i = mintMaxCount To mcolItems.Count
+            For i = mcolItems.Count To mintMaxCount Step -1
                 mcolItems.Remove(i)
             Next i
         End If

@@ -72,31 +72,34 @@ Public Class clsUserMemo
         ' The record length comes from Len of the structure, so changing field sizes in
         ' UserMemoItem changes how existing files are read.
         FileOpen(FF, strDatafile, OpenMode.Random, OpenAccess.Read, , Len(sItem))
-        Do Until EOF(FF)
-            'Get file data
-            FileGet(FF, sItem)
+        Try
+            Do Until EOF(FF)
+                'Get file data
+                FileGet(FF, sItem)
 
-            strUserMemoID = Trim(sItem.UserMemoID)
-            ' Records whose ID does not start with "UM" are skipped.
-            If strUserMemoID.Substring(0, 2) = "UM" Then
+                strUserMemoID = Trim(sItem.UserMemoID)
+                ' Records whose ID does not start with "UM" are skipped.
+                If strUserMemoID.Substring(0, 2) = "UM" Then
 
-                'Add item to collection
-                item = New clsUserMemoItem
-                item.UserMemoID = strUserMemoID
-                item.IsNewMemo = False
-                item.PageTopicNo = sItem.PageTopicNo
-                item.ContIndex = sItem.ContInfoIndex
-                item.SaveDate = sItem.SaveDate
-                ' Fixed strings come back space-padded to 1024 characters. The stored length
-                ' recovers the text exactly, including trailing spaces the user typed.
-                item.UserTitle = sItem.UserTitle.Substring(0, sItem.UserTitleLen)
-                item.UserMemo = sItem.UserMemo.Substring(0, sItem.UserMemoLen)
-                ' The ID is the collection key, so two records with the same ID raise an error on
-                ' Add.
-                mcolItems.Add(item, strUserMemoID)
-            End If
-        Loop
-        FileClose(FF)
+                    'Add item to collection
+                    item = New clsUserMemoItem
+                    item.UserMemoID = strUserMemoID
+                    item.IsNewMemo = False
+                    item.PageTopicNo = sItem.PageTopicNo
+                    item.ContIndex = sItem.ContInfoIndex
+                    item.SaveDate = sItem.SaveDate
+                    ' Fixed strings come back space-padded to 1024 characters. The stored length
+                    ' recovers the text exactly, including trailing spaces the user typed.
+                    item.UserTitle = sItem.UserTitle.Substring(0, sItem.UserTitleLen)
+                    item.UserMemo = sItem.UserMemo.Substring(0, sItem.UserMemoLen)
+                    ' The ID is the collection key, so two records with the same ID raise an error on
+                    ' Add.
+                    mcolItems.Add(item, strUserMemoID)
+                End If
+            Loop
+        Finally
+            FileClose(FF)
+        End Try
     End Sub
 
     ''' <summary>
@@ -114,6 +117,8 @@ Public Class clsUserMemo
 
         FF = FreeFile()
         strDatafile = mobjUserDataFile.GetNewUserDataFile(clsUserDataFile.enumUserDataFileType.USER_MEMO)
+        ' A save in the same second gets the same name, and Random mode never shortens a file.
+        File.Delete(strDatafile)
         FileOpen(FF, strDatafile, OpenMode.Random, OpenAccess.Write, , Len(sItem))
         ' Collection order is written as it stands, so the newest memo is the first record.
         For i = 1 To mcolItems.Count
@@ -137,7 +142,7 @@ Public Class clsUserMemo
 
         ' Trimming runs only once Count has reached MaxCount.
         If mcolItems.Count > mintMaxCount - 1 Then
-            For i = mintMaxCount To mcolItems.Count
+            For i = mcolItems.Count To mintMaxCount Step -1
                 mcolItems.Remove(i)
             Next i
         End If

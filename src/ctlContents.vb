@@ -467,7 +467,7 @@ Public Class ctlContents
 
         End If
 
-        strSelContID = grdContents.Rows(grdContents.Row).UserData
+        If grdContents.Row > 0 Then strSelContID = grdContents.Rows(grdContents.Row).UserData
 
         If mintContSortOrder(e.Col) = 1 Then
 

@@ -548,10 +548,10 @@ Partial Public Class ctlSearch
 
         Else
 
-            ' The month is looked up by combo position plus one in the year last loaded by
-            ' SetPubMonth.
-            Dim objPubMonthFrom As clsPubMonth = DirectCast(mobjCurPubYearFrom.PubMonths(cmbPubMonth(0).SelectedIndex + 1), clsPubMonth)
-            Dim objPubMonthTo As clsPubMonth = DirectCast(mobjCurPubYearTo.PubMonths(cmbPubMonth(1).SelectedIndex + 1), clsPubMonth)
+            ' The month is looked up by combo position in the year last loaded by SetPubMonth,
+            ' from the month its list starts at: MonthIndexFrom in the calendar's first year, else 1.
+            Dim objPubMonthFrom As clsPubMonth = DirectCast(mobjCurPubYearFrom.PubMonths(cmbPubMonth(0).SelectedIndex + IIf(cmbPubYear(0).SelectedIndex = 0, mCalenderInfo(cmbCalender(0).SelectedIndex).MonthIndexFrom, 1)), clsPubMonth)
+            Dim objPubMonthTo As clsPubMonth = DirectCast(mobjCurPubYearTo.PubMonths(cmbPubMonth(1).SelectedIndex + IIf(cmbPubYear(1).SelectedIndex = 0, mCalenderInfo(cmbCalender(1).SelectedIndex).MonthIndexFrom, 1)), clsPubMonth)
 
             ' Example caption: "昭和" & "5" & "年" & "3" & "月" gives "昭和5年3月".
             strRangeCaption(0) = cmbCalender(0).Text & cmbPubYear(0).Text & "年" & cmbPubMonth(0).Text & "月"

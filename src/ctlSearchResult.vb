@@ -377,8 +377,8 @@ Public Class ctlSearchResult
         End If
 
         cmbPage.Items.Clear()
-        ' With a single page, the one entry runs from 1 to the hit count.
-        If mintResultPageCount = 1 Then
+        ' With a single page (or none), the one entry runs from 1 to the hit count.
+        If mintResultPageCount <= 1 Then
             cmbPage.Items.Add("1～" & CStr(ContCount))
             Exit Sub
         End If

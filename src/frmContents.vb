@@ -140,7 +140,7 @@ Public Class frmContents
         Dim strTmp As String
 
         If IsSortableCol(e.Col) Then
-            strTmp = CStr(grdContents.Rows(grdContents.Row).UserData)
+            If grdContents.Row > 0 Then strTmp = CStr(grdContents.Rows(grdContents.Row).UserData)
             If (mintContSortOrder(e.Col) = 1) Then
                 '本文目次のグリッドを昇順にソート
                 grdContents.Sort(C1.Win.C1FlexGrid.SortFlags.Ascending, e.Col)
@@ -249,7 +249,7 @@ Public Class frmContents
         ' Empty UserData leaves the button state unchanged.
         If strTmp.Length > 0 Then
             objConts = CType(mcolConts.Item(strTmp), clsContents)
-            If objConts.ImageAvailable Then
+            If objConts IsNot Nothing AndAlso objConts.ImageAvailable Then
                 btnShowImage.Enabled = True
             Else
                 btnShowImage.Enabled = False

@@ -1099,7 +1099,8 @@ Public Class frmImage
 
             ' CInt rounds a fraction to the nearest whole number, with halves going to the even
             ' number, so "2.5" becomes 2.
-            i = CInt(strPageNo)
+            ' A huge number is held inside the Integer range, so it gets the not-viewable message.
+            i = CInt(Math.Max(Math.Min(CDbl(strPageNo), Integer.MaxValue), Integer.MinValue))
 
             'ここでは、入力されたコマが現在の閲覧可能なコマ配列の
             'いずれかに含まれている場合はジャンプを許す

@@ -76,7 +76,8 @@ Public Class frmSlideShowSetting
             Return -1
         End If
 
-        lngIntVal = CInt(str)
+        ' Held inside the Integer range first, so a huge number gets the message, not an overflow.
+        lngIntVal = CInt(Math.Max(Math.Min(CDbl(str), Integer.MaxValue), Integer.MinValue))
 
         blnOk = (lngIntVal >= 1) And (lngIntVal <= 10)
         If Not blnOk Then

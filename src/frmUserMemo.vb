@@ -346,6 +346,9 @@ Partial Public Class frmUserMemo
 	End Sub
 	Private Sub grdUserMemo_BeforeSort(ByVal sender As Object, ByVal e As C1.Win.C1FlexGrid.SortColEventArgs) Handles grdUserMemo.BeforeSort
 		If e.Col = 1 Then	'巻号の列
+			' The selected memo's ID is read before the sort moves its row.
+			Dim strUserMemoID As String = ""
+			If grdUserMemo.Row > 0 Then strUserMemoID = grdUserMemo.Rows(grdUserMemo.Row).UserData
 			If mintVolSortOrder = 0 Then
 				' Column 11 holds the VolID, so the volume column is ordered by that ID rather
 				' than by the caption text. After Initialize sets the flag to 1, the first header
@@ -357,10 +360,10 @@ Partial Public Class frmUserMemo
 				mintVolSortOrder = 0
 			End If
 			'選択していた行が表示されるようにする
-			If grdUserMemo.Row > 0 Then
+			If strUserMemoID <> "" Then
 				' After sorting, the row is found again by its memo ID in UserData, because its
 				' index may have changed.
-				ShowRowWithUserMemoID(grdUserMemo.Rows(grdUserMemo.Row).UserData)
+				ShowRowWithUserMemoID(strUserMemoID)
 			End If
 			'グリッド自身でソートしない
 			e.Cancel = True

@@ -139,13 +139,12 @@ int GetScrambledDisplayString(int lSListID, int lSegmentID, char *sBuffer, const
     return 1;
 }
 
-/* No NUL is written: the caller does CInt(buffer), and the spaces it filled the buffer with
-   are left after the number. */
+/* Ends with a NUL, as the display string does. */
 int GetScrambledReturnString(int lSListID, int lSegmentID, char *sBuffer, const char *sKey)
 {
     Segment *s = get_segment(lSListID, lSegmentID);
     if (s == NULL) return 0;
-    memcpy(sBuffer, s->ret, strlen(s->ret));
+    strcpy(sBuffer, s->ret);
     return 1;
 }
 

@@ -99,6 +99,8 @@ Public Class ContentsTests
     <Fact>
     Public Sub HeaderClickSortsBothWaysAndKeepsTheArticle()
         Dim ctl As ctlContents = OpenContentsTab()
+        ' A header click while no issue is listed yet (no row is current) sorts nothing.
+        ClickCell(ctl.grdContents, 0, 6)
         ClickCell(ctl.grdVols, 1, 8)
         Dim unsorted As String() = Titles(ctl.grdContents)
         ClickCell(ctl.grdContents, 3, 6)

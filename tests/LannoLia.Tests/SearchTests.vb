@@ -98,6 +98,7 @@ Public Class SearchTests
     <InlineData(0, False, 0, 0, 0, 7, 0, 0, "1-56", "第190号 大正15年8月 ～ 第197号 昭和2年2月")>
     <InlineData(2, False, 5, 0, 0, 3, 0, 0, "26,32,39", "第193号 大正15年11月 ～ 第195号 昭和2年1月 新年号")>
     <InlineData(0, True, 2, 1, 0, 2, 1, 1, "36-56", "昭和2年1月 ～ 昭和2年2月")>
+    <InlineData(0, True, 2, 0, 0, 2, 0, 0, "29-35", "昭和1年12月 ～ 昭和1年12月")>
     <InlineData(0, True, 0, 0, 3, 0, 0, 2, "15-28", "西暦1926年10月 ～ 西暦1926年11月")>
     Public Sub RangesLimitTheArticles(ByVal category As Integer, ByVal byDate As Boolean, ByVal f1 As Integer, ByVal f2 As Integer, ByVal f3 As Integer, ByVal t1 As Integer, ByVal t2 As Integer, ByVal t3 As Integer, ByVal expected As String, ByVal caption As String)
         Dim frm As frmMain = TestApp.OpenMainForm()

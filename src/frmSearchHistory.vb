@@ -158,7 +158,7 @@ Public Class frmSearchHistory
         ' image file OK column is not sortable.
         If e.Col <> C1FlexGrid_COL_SEARCH_HIS.ImageFileOK Then
             'イメージファイルOKフラグ列以外をソート(イメージファイル有時と無時を分ける)
-            strRowKey = CStr(grdSearchHistory.Rows(grdSearchHistory.Row).UserData)
+            If grdSearchHistory.Row > 0 Then strRowKey = CStr(grdSearchHistory.Rows(grdSearchHistory.Row).UserData)
             If mintContSortOrder(e.Col) = FlexGridSortOrder.Asc Then
                 grdSearchHistory.Sort(C1.Win.C1FlexGrid.SortFlags.Ascending, e.Col + 9)
                 mintContSortOrder(e.Col) = FlexGridSortOrder.Desc

@@ -24,15 +24,17 @@ Public Class PrinterInfo
 		Dim PrintArea As New RectangleF
 		Dim hdc As IntPtr
 		Dim PixelPerInch As Integer
+		Dim PixelPerInchY As Integer
 
 		hdc = g.GetHdc()
 		PixelPerInch = GetDeviceCaps(hdc.ToInt32(), LOGPIXELSX)
+		PixelPerInchY = GetDeviceCaps(hdc.ToInt32(), LOGPIXELSY)
 		' Integer / Integer gives a Double in VB, so nothing is truncated before the scaling.
 		' Example: an offset of 100 at 600 dpi gives 16.67.
 		PrintArea.X = (GetDeviceCaps(hdc.ToInt32(), PHYSICALOFFSETX) / PixelPerInch) * 100
-		PrintArea.Y = (GetDeviceCaps(hdc.ToInt32(), PHYSICALOFFSETY) / GetDeviceCaps(hdc.ToInt32(), LOGPIXELSY)) * 100
+		PrintArea.Y = (GetDeviceCaps(hdc.ToInt32(), PHYSICALOFFSETY) / PixelPerInchY) * 100
 		PrintArea.Width = (GetDeviceCaps(hdc.ToInt32(), HORZRES) / PixelPerInch) * 100
-		PrintArea.Height = (GetDeviceCaps(hdc.ToInt32(), VERTRES) / GetDeviceCaps(hdc.ToInt32(), LOGPIXELSY)) * 100
+		PrintArea.Height = (GetDeviceCaps(hdc.ToInt32(), VERTRES) / PixelPerInchY) * 100
 		' The HDC has to be released before the Graphics object is drawn on again.
 		g.ReleaseHdc(hdc)
 

@@ -5,7 +5,7 @@ Imports System.IO
 Public Class clsSearchHistory
     Private mobjUserDataFile As clsUserDataFile
     Private mcolItems As New Collection
-    Private mintMaxCount As Integer = 50
+    Private mintMaxCount As Integer = SEARCH_HISTORY_MAX_COUNT
     ''' <summary>
     ''' Counter for entry IDs. It only grows between loads, so IDs stay unique within the
     ''' collection.

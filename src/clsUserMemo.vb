@@ -6,12 +6,12 @@ Imports System.IO
 Public Class clsUserMemo
     Private mobjUserDataFile As clsUserDataFile
     Private mcolItems As New Collection
-    Private mintMaxCount As Integer = 500
+    Private mintMaxCount As Integer = USER_MEMO_MAX_COUNT
     ''' <summary>
     ''' The record fields hold at most 1024 characters each for title and memo.
     ''' </summary>
-    Private mintUserMemoMaxLength As Integer = 500
-    Private mintUserTitleMaxLength As Integer = 100
+    Private mintUserMemoMaxLength As Integer = USER_MEMO_MAX_LENGTH
+    Private mintUserTitleMaxLength As Integer = USER_TITLE_MAX_LENGTH
 
     Public Property UserDataFile() As clsUserDataFile
         Get

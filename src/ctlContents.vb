@@ -469,17 +469,17 @@ Public Class ctlContents
 
         If grdContents.Row > 0 Then strSelContID = grdContents.Rows(grdContents.Row).UserData
 
-        If mintContSortOrder(e.Col) = 1 Then
+        If mintContSortOrder(e.Col) = FlexGridSortOrder.Asc Then
 
             ' Sorts on the hidden key column 9 places to the right of the clicked one, and flips
             ' the stored order.
             grdContents.Sort(C1.Win.C1FlexGrid.SortFlags.Ascending, e.Col + 9)
-            mintContSortOrder(e.Col) = 0
+            mintContSortOrder(e.Col) = FlexGridSortOrder.Desc
 
         Else
 
             grdContents.Sort(C1.Win.C1FlexGrid.SortFlags.Descending, e.Col + 9)
-            mintContSortOrder(e.Col) = 1
+            mintContSortOrder(e.Col) = FlexGridSortOrder.Asc
 
         End If
 
@@ -703,7 +703,7 @@ Public Class ctlContents
                 ' Every column sorts ascending on its first click for a newly loaded issue.
                 For j = 0 To 8
 
-                    mintContSortOrder(j) = 1
+                    mintContSortOrder(j) = FlexGridSortOrder.Asc
 
                 Next j
 

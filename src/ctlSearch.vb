@@ -583,9 +583,9 @@ Partial Public Class ctlSearch
 
     Private Sub txtKeyword_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtKeyword.KeyPress
 
-        ' 13 is carriage return, so Enter in any criteria field runs the search. Handled keeps the
-        ' key from the control's own processing.
-        If Asc(e.KeyChar) = 13 Then
+        ' Enter in any criteria field runs the search. Handled keeps the key from the control's own
+        ' processing.
+        If Asc(e.KeyChar) = Keys.Enter Then
             btnSearch.PerformClick()
             e.Handled = True
         End If
@@ -594,7 +594,7 @@ Partial Public Class ctlSearch
 
     Private Sub rbKeywordAnd_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles rbKeywordAnd.KeyPress
 
-        If Asc(e.KeyChar) = 13 Then
+        If Asc(e.KeyChar) = Keys.Enter Then
             btnSearch.PerformClick()
             e.Handled = True
         End If
@@ -603,7 +603,7 @@ Partial Public Class ctlSearch
 
     Private Sub rbKeywordOr_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles rbKeywordOr.KeyPress
 
-        If Asc(e.KeyChar) = 13 Then
+        If Asc(e.KeyChar) = Keys.Enter Then
             btnSearch.PerformClick()
             e.Handled = True
         End If
@@ -612,7 +612,7 @@ Partial Public Class ctlSearch
 
     Private Sub txtTitle_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtTitle.KeyPress
 
-        If Asc(e.KeyChar) = 13 Then
+        If Asc(e.KeyChar) = Keys.Enter Then
             btnSearch.PerformClick()
             e.Handled = True
         End If
@@ -622,7 +622,7 @@ Partial Public Class ctlSearch
 
     Private Sub txtAuthor_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtAuthor.KeyPress
 
-        If Asc(e.KeyChar) = 13 Then
+        If Asc(e.KeyChar) = Keys.Enter Then
             btnSearch.PerformClick()
             e.Handled = True
         End If
@@ -632,7 +632,7 @@ Partial Public Class ctlSearch
 
     Private Sub cmbCategory_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles cmbCategory.KeyPress
 
-        If Asc(e.KeyChar) = 13 Then
+        If Asc(e.KeyChar) = Keys.Enter Then
             btnSearch.PerformClick()
             e.Handled = True
         End If
@@ -642,7 +642,7 @@ Partial Public Class ctlSearch
 
     Private Sub rbRangeVol_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles rbRangeVol.KeyPress
 
-        If Asc(e.KeyChar) = 13 Then
+        If Asc(e.KeyChar) = Keys.Enter Then
             btnSearch.PerformClick()
             e.Handled = True
         End If
@@ -652,7 +652,7 @@ Partial Public Class ctlSearch
 
     Private Sub cmbVol1_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles cmbVol1.KeyPress
 
-        If Asc(e.KeyChar) = 13 Then
+        If Asc(e.KeyChar) = Keys.Enter Then
             btnSearch.PerformClick()
             e.Handled = True
         End If
@@ -662,7 +662,7 @@ Partial Public Class ctlSearch
 
     Private Sub cmbVol2_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles cmbVol2.KeyPress
 
-        If Asc(e.KeyChar) = 13 Then
+        If Asc(e.KeyChar) = Keys.Enter Then
             btnSearch.PerformClick()
             e.Handled = True
         End If
@@ -672,7 +672,7 @@ Partial Public Class ctlSearch
 
     Private Sub rbRangePubDate_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles rbRangePubDate.KeyPress
 
-        If Asc(e.KeyChar) = 13 Then
+        If Asc(e.KeyChar) = Keys.Enter Then
             btnSearch.PerformClick()
             e.Handled = True
         End If
@@ -682,7 +682,7 @@ Partial Public Class ctlSearch
 
     Private Sub cmbPubYear1_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles cmbPubYear1.KeyPress
 
-        If Asc(e.KeyChar) = 13 Then
+        If Asc(e.KeyChar) = Keys.Enter Then
             btnSearch.PerformClick()
             e.Handled = True
         End If
@@ -691,7 +691,7 @@ Partial Public Class ctlSearch
     End Sub
     Private Sub cmbPubMonth1_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles cmbPubMonth1.KeyPress
 
-        If Asc(e.KeyChar) = 13 Then
+        If Asc(e.KeyChar) = Keys.Enter Then
             btnSearch.PerformClick()
             e.Handled = True
         End If
@@ -700,7 +700,7 @@ Partial Public Class ctlSearch
     End Sub
     Private Sub cmbPubYear2_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles cmbPubYear2.KeyPress
 
-        If Asc(e.KeyChar) = 13 Then
+        If Asc(e.KeyChar) = Keys.Enter Then
             btnSearch.PerformClick()
             e.Handled = True
         End If
@@ -710,7 +710,7 @@ Partial Public Class ctlSearch
 
     Private Sub cmbPubMonth2_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles cmbPubMonth2.KeyPress
 
-        If Asc(e.KeyChar) = 13 Then
+        If Asc(e.KeyChar) = Keys.Enter Then
             btnSearch.PerformClick()
             e.Handled = True
         End If

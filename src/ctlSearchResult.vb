@@ -241,15 +241,15 @@ Public Class ctlSearchResult
         ' The selected row's content ID is kept so the same article can be selected again after
         ' the rows are reordered.
         Dim strContID As String = grdSearchResult.Rows(grdSearchResult.Row).UserData
-        If mintResultSortOrder(e.Col) = 1 Then
+        If mintResultSortOrder(e.Col) = FlexGridSortOrder.Asc Then
             ' The sort runs on column e.Col + 9, not on the clicked column, so each of columns 0
             ' to 8 needs its sort key nine columns to its right. A value of 1 means the next click
             ' sorts ascending; each click flips it.
             grdSearchResult.Sort(C1.Win.C1FlexGrid.SortFlags.Ascending, e.Col + 9)
-            mintResultSortOrder(e.Col) = 0
+            mintResultSortOrder(e.Col) = FlexGridSortOrder.Desc
         Else
             grdSearchResult.Sort(C1.Win.C1FlexGrid.SortFlags.Descending, e.Col + 9)
-            mintResultSortOrder(e.Col) = 1
+            mintResultSortOrder(e.Col) = FlexGridSortOrder.Asc
         End If
 
         ' Row 0 is the header, so the search starts at 1. If no row matches, the selection is left
@@ -437,7 +437,7 @@ Public Class ctlSearchResult
         ' New rows are loaded here, so every column goes back to sorting ascending on its first
         ' click.
         For intCol = 0 To 8
-            mintResultSortOrder(intCol) = 1
+            mintResultSortOrder(intCol) = FlexGridSortOrder.Asc
         Next
     End Sub
 

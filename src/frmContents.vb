@@ -39,7 +39,7 @@ Public Class frmContents
         Dim intCnt As Integer
         '本文目次の内容を昇順表示するように設定
         For intCnt = 0 To 8
-            mintContSortOrder(intCnt) = 1
+            mintContSortOrder(intCnt) = FlexGridSortOrder.Asc
         Next
 
     End Sub
@@ -141,14 +141,14 @@ Public Class frmContents
 
         If IsSortableCol(e.Col) Then
             If grdContents.Row > 0 Then strTmp = CStr(grdContents.Rows(grdContents.Row).UserData)
-            If (mintContSortOrder(e.Col) = 1) Then
+            If (mintContSortOrder(e.Col) = FlexGridSortOrder.Asc) Then
                 '本文目次のグリッドを昇順にソート
                 grdContents.Sort(C1.Win.C1FlexGrid.SortFlags.Ascending, e.Col)
-                mintContSortOrder(e.Col) = 0
+                mintContSortOrder(e.Col) = FlexGridSortOrder.Desc
             Else
                 '本文目次のグリッドを降順にソート
                 grdContents.Sort(C1.Win.C1FlexGrid.SortFlags.Descending, e.Col)
-                mintContSortOrder(e.Col) = 1
+                mintContSortOrder(e.Col) = FlexGridSortOrder.Asc
             End If
 
             ' Starts at 1 so row 0 is never selected.

@@ -107,7 +107,7 @@ Module modMain
             ' The default is three "|"-separated flag groups of 9, 9 and 11 characters.
             gobjViewSetting.SetAllViewItems(GetRegValueString("AllViewItems", "111111111|111111111|11111111111"))
             ' The default is 50 rows.
-            gobjViewSetting.ResultRecCountInPage = GetRegValueInt("ResultRecCountInPage", SEARCH_HISTORY_MAX_COUNT)
+            gobjViewSetting.ResultRecCountInPage = GetRegValueInt("ResultRecCountInPage", 50)
             gobjViewSetting.SetContDialogViewItems(GetRegValueString("ContDlgViewItems", "111111111"))
 
             ErrLoc = 2

@@ -66,7 +66,7 @@ Public Class clsSearchHistory
                 item.SearchHistoryID = strSearchHistoryID
                 item.ContTopicNo = sItem.TopicNo
                 item.SaveDate = sItem.SaveDate
-                item.Cont = Evrevex.GetCont(sItem.TopicNo)
+                item.Cont = Everest.GetCont(sItem.TopicNo)
                 mcolItems.Add(item, strSearchHistoryID)
             End If
 
@@ -124,7 +124,7 @@ Public Class clsSearchHistory
         item.SearchHistoryID = SearchHistoryID
         item.ContTopicNo = ContTopicNo
         item.SaveDate = Now
-        item.Cont = Evrevex.GetCont(ContTopicNo)
+        item.Cont = Everest.GetCont(ContTopicNo)
         ' Inserting at the front keeps the newest entry first. Before is not accepted on an empty
         ' Collection.
         If mcolItems.Count > 0 Then

@@ -7,7 +7,7 @@ Public Class clsSearchHistoryItem
     Private mintContTopicNo As Integer
     Private mdteSaveDate As Date
     ''' <summary>
-    ''' Set from Evrevex.GetCont when the history is loaded or added. It is not written to disk.
+    ''' Set from Everest.GetCont when the history is loaded or added. It is not written to disk.
     ''' </summary>
     Private mobjCont As clsContents
 

@@ -193,7 +193,7 @@ Public Class ctlContents
                     Return
                 End If
                 ' The request carries the page's image number, not the topic number.
-                objPage = Evrevex.GetPage(objCont.PageTopicNo)
+                objPage = Everest.GetPage(objCont.PageTopicNo)
                 RaiseEvent ShowImageRequest(mstrVolID, objPage.ImageNoNumeric)
             End If
         End If
@@ -581,7 +581,7 @@ Public Class ctlContents
 
         ' Read with the system default code page; each line is a tab-separated row, and the first
         ' becomes the frozen header row.
-        reader = New StreamReader(Evrevex.PublishDataFile, System.Text.Encoding.Default)
+        reader = New StreamReader(Everest.PublishDataFile, System.Text.Encoding.Default)
         Do Until reader.Peek < 0
 
             strLine = reader.ReadLine()
@@ -697,7 +697,7 @@ Public Class ctlContents
             If (objVol.VolID = strVolID) Then
 
                 mstrVolID = strVolID
-                mcolConts = Evrevex.GetContsByVol(objVol)
+                mcolConts = Everest.GetContsByVol(objVol)
                 mobjGrid.ShowContsOnMainContents(grdContents, mcolConts)
 
                 ' Every column sorts ascending on its first click for a newly loaded issue.

@@ -161,7 +161,7 @@ Partial Public Class ctlSearch
 
         Dim objVolume As clsVolume
 
-        Dim strCategories() As String = Evrevex.GetCategories
+        Dim strCategories() As String = Everest.GetCategories
 
         ' Index 0 is the "none" entry, so category strCategories(i) sits at SelectedIndex i + 1.
         ' GetCriteria passes that index as is.
@@ -170,8 +170,8 @@ Partial Public Class ctlSearch
             cmbCategory.Items.Add(strCategories(i))
         Next i
 
-        mcolVols = Evrevex.GetVolsForRangeSearch()
-        mcolPubYears = Evrevex.GetPubYearsForRangeSearch()
+        mcolVols = Everest.GetVolsForRangeSearch()
+        mcolPubYears = Everest.GetPubYearsForRangeSearch()
 
         SetCalenderInfo()
 

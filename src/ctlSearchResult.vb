@@ -430,7 +430,7 @@ Public Class ctlSearchResult
 
         ' mcolResults holds only the current page, keyed by the content ID stored in each row's
         ' UserData.
-        mcolResults = Evrevex.GetContsByContTopicNoArray(ContTopicNoArray, intInput)
+        mcolResults = Everest.GetContsByContTopicNoArray(ContTopicNoArray, intInput)
         mintCurResultPage = Page
         mobjGrid.ShowContsOnMainSearchResult(grdSearchResult, mcolResults)
 

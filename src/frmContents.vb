@@ -225,7 +225,7 @@ Public Class frmContents
         End If
 
         Me.Cursor = System.Windows.Forms.Cursors.WaitCursor
-        objPage = Evrevex.GetPage(objConts.PageTopicNo)
+        objPage = Everest.GetPage(objConts.PageTopicNo)
         ImageForm.SetPage(objPage.ImageNoNumeric)
         Me.Cursor = System.Windows.Forms.Cursors.Default
         Return 0

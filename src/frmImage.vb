@@ -787,7 +787,7 @@ Public Class frmImage
         ' An open dialog is reused. A new one is built from the current issue only when none
         ' exists or it was disposed. SetVolume closes it, so a new issue gets fresh contents.
         If mdlgCont Is Nothing OrElse mdlgCont.IsDisposed() Then
-            colContList = Evrevex.GetContsByVol(mobjCurVol)
+            colContList = Everest.GetContsByVol(mobjCurVol)
             mdlgCont = New frmContents
             mdlgCont.Initialize()
             mdlgCont.SetContents(colContList)
@@ -1332,7 +1332,7 @@ Public Class frmImage
         ' give 122.
         x = mobjCurVol.PageTopicNoInitial + PageNo - 1
 
-        o = Evrevex.GetPage(x)
+        o = Everest.GetPage(x)
         Me.Text = o.TitleBarCaption
 
         Dim ImgData() As Byte

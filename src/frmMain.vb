@@ -103,7 +103,7 @@ Public Class frmMain
         Me.Cursor = Cursors.WaitCursor
         Dim intTopicNos() As Integer
 
-        intTopicNos = Evrevex.GetContTopicNoArrayByFreeWordsDemo(objCriteria)
+        intTopicNos = Everest.GetContTopicNoArrayByFreeWordsDemo(objCriteria)
 
         ' With no hits, the search panel stays visible.
         If intTopicNos.Length = 0 Then
@@ -128,7 +128,7 @@ Public Class frmMain
 
     Private Sub ctlSearchResult_ShowImageRequest(ByVal objCont As clsContents) Handles ctlSearchResult.ShowImageRequest
         Dim objPage As clsPage
-        objPage = Evrevex.GetPage(objCont.PageTopicNo)
+        objPage = Everest.GetPage(objCont.PageTopicNo)
         ShowImage(objCont.VolID, objPage.ImageNoNumeric)
     End Sub
     Private Sub ctlSearchResult_SettingButtonClicked() Handles ctlSearchResult.SettingButtonClicked

@@ -47,7 +47,7 @@ Public Class frmPrintImage
         cmbPageRange = New ComboBox() {Me.cmbPageRange1, Me.cmbPageRange2}
 
         lstCategories.Items.Clear()
-        buf = Evrevex.GetCategories()
+        buf = Everest.GetCategories()
         ' One flag per category, with the same index as lstCategories, so ItemCheck can update it
         ' by e.Index.
         ReDim mbCategorySelected(buf.Length - 1)
@@ -285,7 +285,7 @@ Public Class frmPrintImage
         For page = 1 To mobjScrambledImage.ImageCount
             ' Page numbers here are 1-based and map to topic numbers from mintInitialPageTopicNo,
             ' e.g. initial topic 40 and page 3 give topic 42.
-            objPage = Evrevex.GetPage(mintInitialPageTopicNo + page - 1)
+            objPage = Everest.GetPage(mintInitialPageTopicNo + page - 1)
             If IsPrintPage(objPage.CategoryPrintFlag) Then
                 pageCount = pageCount + 1
                 ReDim Preserve ret(pageCount - 1)
@@ -346,7 +346,7 @@ Public Class frmPrintImage
                     _printDocument.DefaultPageSettings.Landscape = False
                 End If
             End If
-            objPage = Evrevex.GetPage(mintInitialPageTopicNo + CType(PrintPages(i) - 1, Integer))
+            objPage = Everest.GetPage(mintInitialPageTopicNo + CType(PrintPages(i) - 1, Integer))
             _printDocument.DocumentName = objPage.TitleBarCaption & " - " & CStr(PrintPages(i))
             ' Each page is sent as its own print job, named after the title and page number.
             _printDocument.Print()

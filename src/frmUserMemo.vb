@@ -306,7 +306,7 @@ Partial Public Class frmUserMemo
 		strUserMemoID = GetCurrentUserMemoID()
 		If Len(strUserMemoID) > 0 Then
 			mobjUserMemoItem = UserMemo.Items(strUserMemoID)
-			mobjPage = Evrevex.GetPage(mobjUserMemoItem.PageTopicNo)
+			mobjPage = Everest.GetPage(mobjUserMemoItem.PageTopicNo)
 			lblVolume.Text = mobjPage.VolCaption & "号 " & mobjPage.PubDate & "発行"
 			mbTextChangeByUser = False
 			txtTitle.Text = mobjUserMemoItem.UserTitle
@@ -469,7 +469,7 @@ Partial Public Class frmUserMemo
 		For i = 1 To UserMemo.Items.Count
 			' Items is read here by 1-based position, and elsewhere by memo ID.
 			objUserMemoItem = UserMemo.Items(i)
-			objPage = Evrevex.GetPage(objUserMemoItem.PageTopicNo)
+			objPage = Everest.GetPage(objUserMemoItem.PageTopicNo)
 			grd.Rows(i).UserData = objUserMemoItem.UserMemoID
 			grd.SetData(i, 0, objUserMemoItem.SaveDate)
 			grd.SetData(i, 1, objPage.VolCaption)
@@ -574,7 +574,7 @@ Partial Public Class frmUserMemo
 			Exit Sub
 		End If
 		objUserMemoItem = UserMemo.Items(UserMemoID)
-		objPage = Evrevex.GetPage(objUserMemoItem.PageTopicNo)
+		objPage = Everest.GetPage(objUserMemoItem.PageTopicNo)
 		objVolume = gcolAllVols(objPage.VolID)
 		strImageFile = gobjImageLoc.GetImageFile(objVolume)
 		' An empty path means no image file was found for the volume; the form then stays open.

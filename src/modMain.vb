@@ -99,7 +99,7 @@ Module modMain
         Try
 
             ErrLoc = 0
-            gcolAllVols = Evrevex.GetAllVolumes()
+            gcolAllVols = Everest.GetAllVolumes()
 
             ErrLoc = 1
             'ビューの設定

@@ -1,4 +1,4 @@
-/* Stand-in for readslst.dll, the list reader that src/modEvrevex.vb declares, built as
+/* Stand-in for readslst.dll, the list reader that src/modEverest.vb declares, built as
    libreadslst.so. Only the functions the trial calls.
 
    List format (the stand-in's own, not the product's): plain UTF-8 text, one segment per

@@ -1,4 +1,4 @@
-/* Stand-in for Tpcom.DLL, the kana converter that src/modEvrevex.vb declares (used by
+/* Stand-in for Tpcom.DLL, the kana converter that src/modEverest.vb declares (used by
    clsCriteria.Formalize), built as libTpcom.DLL.so: Mono keeps the upper-case ".DLL" of
    Lib "Tpcom.DLL" and looks for Tpcom.DLL or libTpcom.DLL.so. Only the two functions the
    trial calls. Strings are UTF-8. */

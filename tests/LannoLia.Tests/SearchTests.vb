@@ -1,4 +1,4 @@
-' The free-word search job: the criteria of ctlSearch, frmMain's search through Evrevex, the
+' The free-word search job: the criteria of ctlSearch, frmMain's search through Everest, the
 ' results in ctlSearchResult, and a result's page opened in the image window.
 Public Class SearchTests
 
@@ -82,7 +82,7 @@ Public Class SearchTests
 
         If Char.IsDigit(expected(0)) Then
             Assert.Empty(messages)
-            Assert.Equal(expected, String.Join(",", Evrevex.GetContTopicNoArrayByFreeWordsDemo(crit)))
+            Assert.Equal(expected, String.Join(",", Everest.GetContTopicNoArrayByFreeWordsDemo(crit)))
             Assert.Equal("1 / " & expected.Split(","c).Length, frm.ctlSearchResult.lblRecCount.Text)
         Else
             Assert.Equal(New String() {expected}, messages.ToArray())
@@ -114,7 +114,7 @@ Public Class SearchTests
         End If
         Dim crit As clsCriteria = RunSearch(frm, New List(Of String))
 
-        Assert.Equal(Expand(expected), String.Join(",", Evrevex.GetContTopicNoArrayByFreeWordsDemo(crit)))
+        Assert.Equal(Expand(expected), String.Join(",", Everest.GetContTopicNoArrayByFreeWordsDemo(crit)))
         Assert.Equal(caption, frm.ctlSearchResult.lblCriteriaRange.Text)
         frm.Close()
     End Sub

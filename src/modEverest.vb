@@ -5,7 +5,7 @@ Option Explicit On
 ''' Field order and Integer sizes must match the header layout that OpenSList fills, because the
 ''' structure is passed ByRef to native code.
 ''' </summary>
-Module modEvrevex
+Module modEverest
     Public Structure SListHeader
         Dim lListOffset As Integer
         Dim lAddressPoolNumber As Integer

@@ -1,7 +1,7 @@
 Imports System.IO
-Imports LannoLia.modEvrevex
+Imports LannoLia.modEverest
 
-Public Class Evrevex
+Public Class Everest
     Private Const DATA_PATH As String = "DATA\"
 
     Private Const PUBLISH_FILE As String = "PUBLISH1.tsv"

@@ -243,32 +243,32 @@ Public Class frmImage
 '---------------------------------------------------------------------------
 #End Region
     Private Sub frmImage_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
-        Dim iWidth As String
-        Dim iHeight As String
+        Dim intSavedWidth As Integer
+        Dim intSavedHeight As Integer
         Dim intWidth As Integer
         Dim intHeight As Integer
         Const DEFW As Integer = 1024
         Const DEFH As Integer = 740
 
-        iWidth = GetRegValueInt("ImageFormWidth", DEFW)
-        iHeight = GetRegValueInt("ImageFormHeight", DEFH)
+        intSavedWidth = GetRegValueInt("ImageFormWidth", DEFW)
+        intSavedHeight = GetRegValueInt("ImageFormHeight", DEFH)
 
         intWidth = Screen.GetWorkingArea(Me).Width
         intHeight = Screen.GetWorkingArea(Me).Height
 
         ' Centres a saved size that fits in the working area. Otherwise the form fills that side
         ' from 0. For example, a width of 1280 with a saved 1024 gives Left = 128.
-        If intWidth > CDbl(iWidth) Then
-            Me.Width = CInt(iWidth)
-            Me.Left = CInt((intWidth - CDbl(iWidth)) / 2)
+        If intWidth > intSavedWidth Then
+            Me.Width = intSavedWidth
+            Me.Left = CInt((intWidth - intSavedWidth) / 2)
         Else
             Me.Width = intWidth
             Me.Left = 0
         End If
 
-        If intHeight > CDbl(iHeight) Then
-            Me.Height = CInt(iHeight)
-            Me.Top = CInt((intHeight - CDbl(iHeight)) / 2)
+        If intHeight > intSavedHeight Then
+            Me.Height = intSavedHeight
+            Me.Top = CInt((intHeight - intSavedHeight) / 2)
         Else
             Me.Height = intHeight
             Me.Top = 0
@@ -633,14 +633,14 @@ Public Class frmImage
 '---------------------------------------------------------------------------
 #End Region
     Private Sub cmbZoom_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles cmbZoom.KeyPress
-        Dim strMeg As String
+        Dim strMsg As String
         Dim strTitle As String
         Dim strValue As String
         Dim sngScale As Single
 
         If e.KeyChar = Chr(Keys.Enter) Then
 
-            strMeg = ""
+            strMsg = ""
             strTitle = "倍率指定"
 
             ' A picked list item was already applied by SelectedIndexChanged, so only typed text
@@ -659,12 +659,12 @@ Public Class frmImage
                     ledImage.SizeMode = Leadtools.WinForms.RasterViewerSizeMode.Normal
                     ledImage.ScaleFactor = sngScale
                 Else
-                    strMeg = "倍率は" & CStr(ZOOM_MIN * 100) & "から" & CStr(ZOOM_MAX * 100) & "の間で入力してください。"
-                    Call MsgBox(strMeg, MsgBoxStyle.Exclamation, strTitle)
+                    strMsg = "倍率は" & CStr(ZOOM_MIN * 100) & "から" & CStr(ZOOM_MAX * 100) & "の間で入力してください。"
+                    Call MsgBox(strMsg, MsgBoxStyle.Exclamation, strTitle)
                 End If
             Else
-                strMeg = "倍率の指定が不正です。数値を入力してください。"
-                Call MsgBox(strMeg, MsgBoxStyle.Exclamation, strTitle)
+                strMsg = "倍率の指定が不正です。数値を入力してください。"
+                Call MsgBox(strMsg, MsgBoxStyle.Exclamation, strTitle)
             End If
 
         End If
@@ -839,7 +839,7 @@ Public Class frmImage
     ''' </summary>
     Private Sub btnSlideShow_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnSlideShow.Click
         Dim frmSetting As New frmSlideShowSetting
-        Dim intInt As Integer
+        Dim intInterval As Integer
 
         'スライドショーの速度設定を読み込む
         frmSetting.SlideShowInterval = gintSlideShowInterval
@@ -848,14 +848,14 @@ Public Class frmImage
         frmSetting.ShowDialog(Me)
 
         'ダイアログをいったん閉じた場合は何もせずに帰る
-        intInt = frmSetting.SlideShowInterval
+        intInterval = frmSetting.SlideShowInterval
         frmSetting.Dispose()
-        If intInt < 1 Then
+        If intInterval < 1 Then
             Exit Sub
         End If
 
         '開始
-        gintSlideShowInterval = intInt  'スライドショーの速度設定を保存
+        gintSlideShowInterval = intInterval  'スライドショーの速度設定を保存
         btnSlideShow.Visible = False    'スライドショー開始ボタンを隠す
         btnStopSlideShow.Visible = True 'スライドショー停止ボタンを表示
 
@@ -878,7 +878,7 @@ Public Class frmImage
 
         'タイマーをスタートする
         mbSlideShowRunning = True
-        TimerSlideShow.Interval = intInt * 1000
+        TimerSlideShow.Interval = intInterval * 1000
         TimerSlideShow.Start()
     End Sub
 
@@ -1045,11 +1045,9 @@ Public Class frmImage
 '---------------------------------------------------------------------------
 #End Region
     Private Sub cmbVol_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmbVol.SelectedIndexChanged
-        Dim intInt As Integer
-
         '現在と異なる場合のみ
         If mintDemoVolArray(cmbVol.SelectedIndex) <> mobjCurVol.VolIndex Then
-            intInt = SetVolume(gcolAllVols.Item(mintDemoVolArray(cmbVol.SelectedIndex)))
+            Call SetVolume(gcolAllVols.Item(mintDemoVolArray(cmbVol.SelectedIndex)))
         End If
 
     End Sub
@@ -1078,14 +1076,14 @@ Public Class frmImage
 
     Private Sub cmbPage_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles cmbPage.KeyPress
         Dim i As Integer
-        Dim strMega As String
+        Dim strMsg As String
         Dim strTitle As String
         Dim strPageNo As String
 
         If e.KeyChar = Chr(Keys.Enter) Then
 
-            strMega = "1から" & CStr(mobjScrambledImage.ImageCount) & "までの数値を入力してください。"
-            strMega = "数値を入力してください。"
+            strMsg = "1から" & CStr(mobjScrambledImage.ImageCount) & "までの数値を入力してください。"
+            strMsg = "数値を入力してください。"
             strTitle = "コマジャンプ"
 
             'コンボボックスより入力を受付
@@ -1093,7 +1091,7 @@ Public Class frmImage
 
             '入力内容が数値のみかチェックする
             If IsNumeric(strPageNo) = False Then
-                MsgBox(strMega, MsgBoxStyle.Exclamation, strTitle)
+                MsgBox(strMsg, MsgBoxStyle.Exclamation, strTitle)
                 Exit Sub
             End If
 
@@ -1248,7 +1246,7 @@ Public Class frmImage
             Return 1
         End If
 
-        Dim scaleDelta As System.Drawing.Size
+        Dim szDisp As System.Drawing.Size
         Dim f_IsCenter As Boolean
         Dim strImageFile As String
 
@@ -1276,7 +1274,7 @@ Public Class frmImage
         f_IsCenter = True
 
         'ずれの少ないcenter位置を設定する。
-        Dim doScSc As Single = 0.0F 'サイズ変更前のスケールを格納
+        Dim sngOldScale As Single = 0.0F 'サイズ変更前のスケールを格納
         Dim poCenter As New Point(0, 0)
 
         ' Saves the current scale and the view centre in image coordinates, so the next page opens
@@ -1286,21 +1284,21 @@ Public Class frmImage
         If Me.ledImage.IsImageAvailable Then
             '表示中の画像がある場合は、倍率と中心位置を保存する
             f_IsCenter = False
-            doScSc = ledImage.CurrentXScaleFactor
-            scaleDelta.Width = ledImage.Width - SystemInformation.Border3DSize.Width * 2
-            scaleDelta.Height = ledImage.Height - SystemInformation.Border3DSize.Height * 2
+            sngOldScale = ledImage.CurrentXScaleFactor
+            szDisp.Width = ledImage.Width - SystemInformation.Border3DSize.Width * 2
+            szDisp.Height = ledImage.Height - SystemInformation.Border3DSize.Height * 2
             ' A page taller than the visible area means a vertical scroll bar is shown, so its
             ' width is taken off before halving. The same applies to the height when a horizontal
             ' scroll bar is shown.
-            If ledImage.PhysicalViewRectangle.Height > scaleDelta.Height Then
-                poCenter.X = CInt((scaleDelta.Width - SystemInformation.VerticalScrollBarWidth) / 2 - ledImage.PhysicalViewRectangle.X)
+            If ledImage.PhysicalViewRectangle.Height > szDisp.Height Then
+                poCenter.X = CInt((szDisp.Width - SystemInformation.VerticalScrollBarWidth) / 2 - ledImage.PhysicalViewRectangle.X)
             Else
-                poCenter.X = CInt(scaleDelta.Width / 2 - ledImage.PhysicalViewRectangle.X)
+                poCenter.X = CInt(szDisp.Width / 2 - ledImage.PhysicalViewRectangle.X)
             End If
-            If ledImage.PhysicalViewRectangle.Width > scaleDelta.Width Then
-                poCenter.Y = CInt((scaleDelta.Height - SystemInformation.HorizontalScrollBarHeight) / 2 - ledImage.PhysicalViewRectangle.Y)
+            If ledImage.PhysicalViewRectangle.Width > szDisp.Width Then
+                poCenter.Y = CInt((szDisp.Height - SystemInformation.HorizontalScrollBarHeight) / 2 - ledImage.PhysicalViewRectangle.Y)
             Else
-                poCenter.Y = CInt(scaleDelta.Height / 2 - ledImage.PhysicalViewRectangle.Y)
+                poCenter.Y = CInt(szDisp.Height / 2 - ledImage.PhysicalViewRectangle.Y)
             End If
             Me.ledImage.Image = Nothing
         Else
@@ -1326,14 +1324,14 @@ Public Class frmImage
         cmbZoom.Text = ""
         cmbZoom.Refresh()
 
-        Dim x As Integer
-        Dim o As clsPage
+        Dim intPageTopicNo As Integer
+        Dim objPage As clsPage
         ' Maps the page to its record number. For example, PageTopicNoInitial 120 and PageNo 3
         ' give 122.
-        x = mobjCurVol.PageTopicNoInitial + PageNo - 1
+        intPageTopicNo = mobjCurVol.PageTopicNoInitial + PageNo - 1
 
-        o = Everest.GetPage(x)
-        Me.Text = o.TitleBarCaption
+        objPage = Everest.GetPage(intPageTopicNo)
+        Me.Text = objPage.TitleBarCaption
 
         Dim ImgData() As Byte
 
@@ -1341,10 +1339,10 @@ Public Class frmImage
 
         ' The stream position is at the end after Write, so Seek back to the start before
         ' RasterCodecs reads it.
-        Dim mstr As New System.IO.MemoryStream
+        Dim ms As New System.IO.MemoryStream
 
-        mstr.Write(ImgData, 0, ImgData.Length)
-        mstr.Seek(0, IO.SeekOrigin.Begin)
+        ms.Write(ImgData, 0, ImgData.Length)
+        ms.Seek(0, IO.SeekOrigin.Begin)
 
 
         ledImage.BeginUpdate()
@@ -1353,8 +1351,8 @@ Public Class frmImage
         ' ImageFilter path built in Initialize.
         RasterCodecs.CodecsPath = mstrLeadToolsImageFilter
         Dim rc As New RasterCodecs
-        ledImage.Image = rc.Load(mstr)
-        mstr.Close()
+        ledImage.Image = rc.Load(ms)
+        ms.Close()
 
         'モノクロ2値をグレースケール画像に変換
         If ledImage.Image.BitsPerPixel = 1 Then
@@ -1382,8 +1380,8 @@ Public Class frmImage
 
             'ユーザーの選択する倍率で、画像をセンター表示へ
             If ledImage.SizeMode = Leadtools.WinForms.RasterViewerSizeMode.Normal Then
-                If doScSc > 0 Then
-                    ledImage.ScaleFactor = doScSc
+                If sngOldScale > 0 Then
+                    ledImage.ScaleFactor = sngOldScale
                 End If
                 ledImage.CenterAtPoint(poCenter)
             End If
@@ -1570,7 +1568,7 @@ Public Class frmImage
 #End Region
     Private Sub AdjustControls()
         '幅の定数
-        Dim CURYA_BUTTON_SIZE As New System.Drawing.Size(64, 32)
+        Dim COMMAND_BUTTON_SIZE As New System.Drawing.Size(64, 32)
         '幅の定数
         Dim GOTOPAGE_BUTTON_SIZE As New System.Drawing.Size(80, 32)
         '幅の定数
@@ -1582,20 +1580,20 @@ Public Class frmImage
         Me.CommandPanel1.Height = 48
         'ボタン幅、高さ
         'コマフレーム
-        Me.btnFitWindow.Size = CURYA_BUTTON_SIZE
-        Me.rbMouseZoomIn.Size = CURYA_BUTTON_SIZE
-        Me.rbMouseZoomOut.Size = CURYA_BUTTON_SIZE
-        Me.rbMousePan.Size = CURYA_BUTTON_SIZE
-        Me.rbMouseZoomToArea.Size = CURYA_BUTTON_SIZE
+        Me.btnFitWindow.Size = COMMAND_BUTTON_SIZE
+        Me.rbMouseZoomIn.Size = COMMAND_BUTTON_SIZE
+        Me.rbMouseZoomOut.Size = COMMAND_BUTTON_SIZE
+        Me.rbMousePan.Size = COMMAND_BUTTON_SIZE
+        Me.rbMouseZoomToArea.Size = COMMAND_BUTTON_SIZE
         Me.cmbZoom.Size = New System.Drawing.Size(80, 20)
-        Me.btnRotL.Size = CURYA_BUTTON_SIZE
-        Me.btnRotR.Size = CURYA_BUTTON_SIZE
+        Me.btnRotL.Size = COMMAND_BUTTON_SIZE
+        Me.btnRotR.Size = COMMAND_BUTTON_SIZE
         Me.btnShowMain.Size = GOTOPAGE_BUTTON_SIZE
-        Me.btnShowSearchResult.Size = CURYA_BUTTON_SIZE
-        Me.btnShowContents.Size = CURYA_BUTTON_SIZE
-        Me.btnShowUserMemo.Size = CURYA_BUTTON_SIZE
-        Me.btnPrintImage.Size = CURYA_BUTTON_SIZE
-        Me.btnClose.Size = CURYA_BUTTON_SIZE
+        Me.btnShowSearchResult.Size = COMMAND_BUTTON_SIZE
+        Me.btnShowContents.Size = COMMAND_BUTTON_SIZE
+        Me.btnShowUserMemo.Size = COMMAND_BUTTON_SIZE
+        Me.btnPrintImage.Size = COMMAND_BUTTON_SIZE
+        Me.btnClose.Size = COMMAND_BUTTON_SIZE
 
         'ボタン配置
         'コマフレーム

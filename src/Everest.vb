@@ -617,14 +617,13 @@ Public Class Everest
         Dim hSList As Integer
         Dim rtn As Integer
         Dim strListFile As String
-        Dim strAdpOutputFile As String
+        Dim strTempDir As String
         Dim objSListHeader As SListHeader
 
         strListFile = Path.Combine(Application.StartupPath, DATA_PATH & LIST_BUNRUI01)
-        ' This holds the temp directory, not a file path.
-        strAdpOutputFile = GetTempDir()
+        strTempDir = GetTempDir()
         objEveSearch.AdpFileName = "srch_cat.tmp"
-        objEveSearch.AdpFilePath = Path.Combine(strAdpOutputFile, objEveSearch.AdpFileName)
+        objEveSearch.AdpFilePath = Path.Combine(strTempDir, objEveSearch.AdpFileName)
         objSListHeader = GetInitializedSListHeader()
         hSList = OpenSList(strListFile, objSListHeader)
         ' Writes the addresses of the category's segment to srch_cat.tmp and returns their count
@@ -825,11 +824,8 @@ Public Class Everest
     End Function
 
     Private Shared Function SplitDisplayString(ByVal buf As String, Optional ByVal strDelimiter As String = vbTab) As String()
-        Dim string1 As String
-
-        string1 = RemoveNull(buf)
         ' Fields are separated by tabs by default and matched by exact character.
-        SplitDisplayString = Split(string1, strDelimiter, , CompareMethod.Binary)
+        SplitDisplayString = Split(RemoveNull(buf), strDelimiter, , CompareMethod.Binary)
     End Function
 
     Private Shared Function RemoveNull(ByVal buf As String) As String

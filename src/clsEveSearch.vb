@@ -247,9 +247,7 @@ Public Class clsCriteria
 	''' </summary>
 	Public ReadOnly Property ContTopicNoRange() As Integer()
 		Get
-			Dim temp() As Integer
-			temp = mintContTopicNoRange
-			ContTopicNoRange = temp
+			ContTopicNoRange = mintContTopicNoRange
 		End Get
 	End Property
 
@@ -513,7 +511,7 @@ Public Class clsCriteria
 
 	Private Shared Function IsIncludeUnicodeChar(str As String) As Boolean
 		Dim strSjisDataToString As String
-		Dim nSornak As Integer, nSjis As Integer, nEuc As Integer
+		Dim nCodePage As Integer, nSjis As Integer, nEuc As Integer
 		Dim unicodeBytes() As Byte, sjisBytes() As Byte
 
 		' An empty string has nothing to lose in conversion.
@@ -524,15 +522,15 @@ Public Class clsCriteria
 		Try
 			'Unicodeの文字列からShift JISのエンコーディングで文字列を読み取る
 
-			nSornak = 50220 'Shift JISとEUCの相互変換はインターネット上では50220を使っている！！！！！？？？？？
+			nCodePage = 50220 'Shift JISとEUCの相互変換はインターネット上では50220を使っている！！！！！？？？？？
 			nSjis = 932
 			nEuc = 932
-			nSornak = nSjis
+			nCodePage = nSjis
 			' This is a round trip through code page 932 (Shift JIS). Characters it cannot encode
 			' are replaced, so the decoded text differs from the input.
 			unicodeBytes = System.Text.Encoding.Unicode.GetBytes(str)
-			sjisBytes = System.Text.Encoding.Convert(System.Text.Encoding.Unicode, System.Text.Encoding.GetEncoding(nSornak), unicodeBytes)
-			strSjisDataToString = System.Text.Encoding.GetEncoding(nSornak).GetString(sjisBytes)
+			sjisBytes = System.Text.Encoding.Convert(System.Text.Encoding.Unicode, System.Text.Encoding.GetEncoding(nCodePage), unicodeBytes)
+			strSjisDataToString = System.Text.Encoding.GetEncoding(nCodePage).GetString(sjisBytes)
 			If StrComp(str, strSjisDataToString) = 0 Then
 				IsIncludeUnicodeChar = False
 			Else

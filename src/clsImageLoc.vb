@@ -41,7 +41,6 @@ Public Class clsImageLoc
 		'1冊1ファイルとされるため、各ファイルの存在はチェックしない。
 
 		Dim strFileName As String
-		Dim strImgFile As String = ""
 		' Only the img folder beside the executable is searched. For example, VolID 0123 gives
 		' FK0123.tpi. A missing file returns "".
 		strFileName = "FK" & objVol.VolID & ".tpi"

@@ -252,15 +252,13 @@ Public Class clsPage
 		Dim i As Integer
 		Dim cont As clsContents
 		Dim ar() As String
-		Dim start As Integer, stp As Integer
 
 		'コンテンツIDは連番とする
 
 		mcolUserMemoConts = New Collection
 
 		'記事数分、内容のContentsオブジェクトを生成
-		start = 1 : stp = ContCountNumeric
-		For i = start To stp
+		For i = 1 To ContCountNumeric
 			' The key and the ContID are the same, so items can be looked up by ContID. Format
 			' pads to four digits: 12 gives "CONT0012".
 			strKey = "CONT" & Format(i, "0000")
@@ -274,32 +272,28 @@ Public Class clsPage
 			' Entry i-1 goes to article CONTi. A list shorter than ContCount raises an index
 			' error, and extra entries are ignored.
 			ar = Split(mstrFieldValue(14), ControlChars.VerticalTab)
-			start = 1 : stp = mcolUserMemoConts.Count
-			For i = start To stp
+			For i = 1 To mcolUserMemoConts.Count
 				cont = mcolUserMemoConts.Item(i)
 				cont.Field_Title = ar(i - 1)
 			Next
 		End If
 		If Len(mstrFieldValue(15)) > 0 Then
 			ar = Split(mstrFieldValue(15), ControlChars.VerticalTab)
-			start = 1 : stp = mcolUserMemoConts.Count
-			For i = start To stp
+			For i = 1 To mcolUserMemoConts.Count
 				cont = mcolUserMemoConts.Item(i)
 				cont.Field_Author = ar(i - 1)
 			Next
 		End If
 		If Len(mstrFieldValue(16)) > 0 Then
 			ar = Split(mstrFieldValue(16), ControlChars.VerticalTab)
-			start = 1 : stp = mcolUserMemoConts.Count
-			For i = start To stp
+			For i = 1 To mcolUserMemoConts.Count
 				cont = mcolUserMemoConts.Item(i)
 				cont.Field_Category = ar(i - 1)
 			Next
 		End If
 		If Len(mstrFieldValue(17)) > 0 Then
 			ar = Split(mstrFieldValue(17), ControlChars.VerticalTab)
-			start = 1 : stp = mcolUserMemoConts.Count
-			For i = start To stp
+			For i = 1 To mcolUserMemoConts.Count
 				cont = mcolUserMemoConts.Item(i)
 				cont.Field_Genre = ar(i - 1)
 			Next

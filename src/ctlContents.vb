@@ -302,7 +302,6 @@ Public Class ctlContents
     Private Function GetVolsFromCaption(ByVal caption As String) As String()
 
         Dim Vols(-1) As String
-        Dim Subs() As String
         Dim pos As Integer
 
         Try
@@ -317,8 +316,7 @@ Public Class ctlContents
 
             If pos > 0 Then
 
-                Subs = Split(caption, "/", -1, CompareMethod.Text)
-                Return Subs
+                Return Split(caption, "/", -1, CompareMethod.Text)
 
             Else
 

@@ -346,7 +346,7 @@ Public Class frmPrintImage
                     _printDocument.DefaultPageSettings.Landscape = False
                 End If
             End If
-            objPage = Everest.GetPage(mintInitialPageTopicNo + CType(PrintPages(i) - 1, Integer))
+            objPage = Everest.GetPage(mintInitialPageTopicNo + PrintPages(i) - 1)
             _printDocument.DocumentName = objPage.TitleBarCaption & " - " & CStr(PrintPages(i))
             ' Each page is sent as its own print job, named after the title and page number.
             _printDocument.Print()

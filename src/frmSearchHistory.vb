@@ -88,13 +88,10 @@ Public Class frmSearchHistory
 
     Private Sub btnShowImage_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles btnShowImage.Click
         Dim strImageFile As String
-        Dim strMsg As String
-
-        strMsg = "開く"
 
         If Not ImageForm Is Nothing Then
             If ImageForm.SlideShowRunning = True Then
-                MsgBox("スライドショーが実行中です。", MsgBoxStyle.OkOnly + MsgBoxStyle.Exclamation, strMsg)
+                MsgBox("スライドショーが実行中です。", MsgBoxStyle.OkOnly + MsgBoxStyle.Exclamation, "開く")
                 Exit Sub
             End If
         End If

@@ -40,7 +40,7 @@ Module modEverest
     Declare Function GetAddressNumber Lib "readslst.dll" (ByVal lSListID As Integer, ByVal lSegmentID As Integer) As Integer
     Declare Function GetAddress Lib "readslst.dll" (ByVal lSListID As Integer, ByVal lSegmentID As Integer, ByRef AddressBuffer As Integer) As Integer
 
-    Declare Function tpever1 Lib "Eve32.dll" (ByVal a As String, ByVal B As String, ByVal C As String, ByVal D As String, ByVal E As String, ByVal F As Short) As Integer
+    Declare Function tpever1 Lib "Eve32.dll" (ByVal sEveDir As String, ByVal sDevice As String, ByVal sWorkDir As String, ByVal sAdpFile As String, ByVal sSearchString As String, ByVal nKeyNo As Short) As Integer
 
     Declare Function TpZenToHan Lib "Tpcom.DLL" (ByVal Inl As String, ByVal Out As String) As Short
     Declare Function TpHanToZen Lib "Tpcom.DLL" (ByVal Inl As String, ByVal Out As String, ByVal Flag As Short) As Short
@@ -107,7 +107,7 @@ Module modEverest
                         FileS2 = last_name
                     Else
                         ' "0000" pads the index, so i = 12 gives ~tpw0012.tmp.
-                        FileS2 = adp_path & "~tpw" & Format(CShort(i), "0000") & ".tmp" '<2.40>
+                        FileS2 = adp_path & "~tpw" & Format(i, "0000") & ".tmp" '<2.40>
                     End If
                     PATH1 = adp_path & Chr(0)
                     FileN1 = adp_name & Chr(0)
@@ -136,7 +136,7 @@ Module modEverest
                     If i = adp_cnt - 2 Then
                         FileS2 = last_name
                     Else
-                        FileS2 = adp_path & "~tpw" & Format(CShort(i), "0000") & ".tmp" '<2.40>
+                        FileS2 = adp_path & "~tpw" & Format(i, "0000") & ".tmp" '<2.40>
                     End If
                     PATH1 = adp_path & Chr(0)
                     FileN1 = adp_name & Chr(0)

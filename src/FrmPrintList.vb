@@ -160,8 +160,8 @@ Public Class frmPrintList
         '　ページ番号・文末記述等の描画
         Dim strPageNum As String = mintPrintPage & "ページ目"
         ' This places the page number so it ends at the right edge of the print area.
-        Dim MarginRight As String = mActPrintArea.X + mActPrintArea.Width - g.MeasureString(strPageNum, PrintFont).Width
-        g.DrawString(strPageNum, PrintFont, Brushes.Black, MarginRight, mActPrintArea.Y)
+        Dim sglPageNumX As Single = mActPrintArea.X + mActPrintArea.Width - g.MeasureString(strPageNum, PrintFont).Width
+        g.DrawString(strPageNum, PrintFont, Brushes.Black, sglPageNumX, mActPrintArea.Y)
 
         '　このページに印刷されるべき行数は
         Dim sglRegionHeight As Single       '印刷領域の高さ
@@ -248,57 +248,57 @@ Public Class frmPrintList
     '  g         Graphicsオブジェクト
     '  sglCurY   行の先頭座標
     Private Sub PrintContents(ByVal objCont As clsContents, ByVal g As Graphics, ByVal sglCurY As Single)
-        Dim lngCapX As Single       '見出し項目のX座標
-        Dim lngDataX As Single      '項目値のX座標
+        Dim sglCapX As Single       '見出し項目のX座標
+        Dim sglDataX As Single      '項目値のX座標
 
         '各項目の印刷
         '　項目ラベル及び値の印刷
         '　値の印字開始座標は、ラベルの印字開始座標+ラベルの印字幅
 
         '　項目ラベルの印刷開始座標
-        lngCapX = msglCaptionX(0)
+        sglCapX = msglCaptionX(0)
         '　値の印刷開始座標は、選んだフォントによって
         '　文字間の余白が空く関係から、ラベル名称とは無関係に
         '   配置します
-        lngDataX = msglFieldValueX(0)
+        sglDataX = msglFieldValueX(0)
 
         '　値の印刷
-        g.DrawString("通号（巻号）", PrintFont, Brushes.Black, lngCapX, sglCurY)
-        g.DrawString(objCont.Field_Vol, PrintFont, Brushes.Black, lngDataX, sglCurY)
+        g.DrawString("通号（巻号）", PrintFont, Brushes.Black, sglCapX, sglCurY)
+        g.DrawString(objCont.Field_Vol, PrintFont, Brushes.Black, sglDataX, sglCurY)
         sglCurY += msglRowHeight
-        g.DrawString("発行年月日", PrintFont, Brushes.Black, lngCapX, sglCurY)
-        g.DrawString(objCont.Field_PubDate, PrintFont, Brushes.Black, lngDataX, sglCurY)
+        g.DrawString("発行年月日", PrintFont, Brushes.Black, sglCapX, sglCurY)
+        g.DrawString(objCont.Field_PubDate, PrintFont, Brushes.Black, sglDataX, sglCurY)
         sglCurY += msglRowHeight
-        g.DrawString("特集号名", PrintFont, Brushes.Black, lngCapX, sglCurY)
-        g.DrawString(objCont.Field_SpecialVol, PrintFont, Brushes.Black, lngDataX, sglCurY)
+        g.DrawString("特集号名", PrintFont, Brushes.Black, sglCapX, sglCurY)
+        g.DrawString(objCont.Field_SpecialVol, PrintFont, Brushes.Black, sglDataX, sglCurY)
         sglCurY += msglRowHeight
-        g.DrawString("種別", PrintFont, Brushes.Black, lngCapX, sglCurY)
-        g.DrawString(objCont.Field_Category, PrintFont, Brushes.Black, lngDataX, sglCurY)
+        g.DrawString("種別", PrintFont, Brushes.Black, sglCapX, sglCurY)
+        g.DrawString(objCont.Field_Category, PrintFont, Brushes.Black, sglDataX, sglCurY)
         sglCurY += msglRowHeight
-        g.DrawString("目次区分", PrintFont, Brushes.Black, lngCapX, sglCurY)
-        g.DrawString(objCont.Field_Genre, PrintFont, Brushes.Black, lngDataX, sglCurY)
+        g.DrawString("目次区分", PrintFont, Brushes.Black, sglCapX, sglCurY)
+        g.DrawString(objCont.Field_Genre, PrintFont, Brushes.Black, sglDataX, sglCurY)
         sglCurY += msglRowHeight
-        g.DrawString("頁", PrintFont, Brushes.Black, lngCapX, sglCurY)
-        g.DrawString(objCont.Field_Page, PrintFont, Brushes.Black, lngDataX, sglCurY)
+        g.DrawString("頁", PrintFont, Brushes.Black, sglCapX, sglCurY)
+        g.DrawString(objCont.Field_Page, PrintFont, Brushes.Black, sglDataX, sglCurY)
         sglCurY += msglRowHeight
 
-        g.DrawString("タイトル", PrintFont, Brushes.Black, lngCapX, sglCurY)
+        g.DrawString("タイトル", PrintFont, Brushes.Black, sglCapX, sglCurY)
         '   行数はは配列に格納済みのため配列の行数分印字する
         For intCnt As Integer = 0 To objCont.PrintTitle.Length - 1
-            g.DrawString(objCont.PrintTitle(intCnt), PrintFont, Brushes.Black, lngDataX, sglCurY)
+            g.DrawString(objCont.PrintTitle(intCnt), PrintFont, Brushes.Black, sglDataX, sglCurY)
             sglCurY += msglRowHeight
         Next
 
-        g.DrawString("執筆者・広告主", PrintFont, Brushes.Black, lngCapX, sglCurY)
+        g.DrawString("執筆者・広告主", PrintFont, Brushes.Black, sglCapX, sglCurY)
         '   行数はは配列に格納済みのため配列の行数分印字する
         For intCnt As Integer = 0 To objCont.PrintAuthor.Length - 1
-            g.DrawString(objCont.PrintAuthor(intCnt), PrintFont, Brushes.Black, lngDataX, sglCurY)
+            g.DrawString(objCont.PrintAuthor(intCnt), PrintFont, Brushes.Black, sglDataX, sglCurY)
             sglCurY += msglRowHeight
         Next
         ' Any fixed row added or removed here must also change the 7 in pd_PrintPage, or entries
         ' will overflow or leave gaps.
-        g.DrawString("Disc", PrintFont, Brushes.Black, lngCapX, sglCurY)
-        g.DrawString(objCont.Field_Disc, PrintFont, Brushes.Black, lngDataX, sglCurY)
+        g.DrawString("Disc", PrintFont, Brushes.Black, sglCapX, sglCurY)
+        g.DrawString(objCont.Field_Disc, PrintFont, Brushes.Black, sglDataX, sglCurY)
 
     End Sub
 

@@ -23,17 +23,17 @@ Public Class PrinterInfo
 	Public Shared Function GetActualPrintArea(ByVal g As Graphics) As RectangleF
 		Dim PrintArea As New RectangleF
 		Dim hdc As IntPtr
-		Dim PixelPerInch As Integer
+		Dim PixelPerInchX As Integer
 		Dim PixelPerInchY As Integer
 
 		hdc = g.GetHdc()
-		PixelPerInch = GetDeviceCaps(hdc.ToInt32(), LOGPIXELSX)
+		PixelPerInchX = GetDeviceCaps(hdc.ToInt32(), LOGPIXELSX)
 		PixelPerInchY = GetDeviceCaps(hdc.ToInt32(), LOGPIXELSY)
 		' Integer / Integer gives a Double in VB, so nothing is truncated before the scaling.
 		' Example: an offset of 100 at 600 dpi gives 16.67.
-		PrintArea.X = (GetDeviceCaps(hdc.ToInt32(), PHYSICALOFFSETX) / PixelPerInch) * 100
+		PrintArea.X = (GetDeviceCaps(hdc.ToInt32(), PHYSICALOFFSETX) / PixelPerInchX) * 100
 		PrintArea.Y = (GetDeviceCaps(hdc.ToInt32(), PHYSICALOFFSETY) / PixelPerInchY) * 100
-		PrintArea.Width = (GetDeviceCaps(hdc.ToInt32(), HORZRES) / PixelPerInch) * 100
+		PrintArea.Width = (GetDeviceCaps(hdc.ToInt32(), HORZRES) / PixelPerInchX) * 100
 		PrintArea.Height = (GetDeviceCaps(hdc.ToInt32(), VERTRES) / PixelPerInchY) * 100
 		' The HDC has to be released before the Graphics object is drawn on again.
 		g.ReleaseHdc(hdc)

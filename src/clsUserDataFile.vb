@@ -37,7 +37,7 @@ Public Class clsUserDataFile
         Dim i As Integer
         Dim strDataFile As String
         Dim strDataFiles() As String
-        Dim strLastestFile As String
+        Dim strLatestFile As String
 
         strDataFiles = Directory.GetFiles(mstrDataFolder, GetFileHead(FileType) & "*.dat")
         If strDataFiles.Length = 0 Then
@@ -47,19 +47,19 @@ Public Class clsUserDataFile
         End If
 
         strDataFile = ""
-        strLastestFile = ""
+        strLatestFile = ""
         For i = 0 To strDataFiles.Length - 1
             strDataFile = UCase(Path.GetFileName(strDataFiles(i)))
             ' The timestamp has a fixed width, so the greatest name is also the newest file of
             ' that type.
-            If strDataFile > strLastestFile Then
-                strLastestFile = strDataFile
+            If strDataFile > strLatestFile Then
+                strLatestFile = strDataFile
             End If
         Next i
 
         ' The name was upper-cased only for comparison. Windows paths ignore case, so the rebuilt
         ' path still opens the file.
-        Return Path.Combine(mstrDataFolder, strLastestFile)
+        Return Path.Combine(mstrDataFolder, strLatestFile)
     End Function
 
     Public Sub DeleteUserDataFiles(ByVal FileType As enumUserDataFileType)

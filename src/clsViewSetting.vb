@@ -64,24 +64,24 @@ Public Class clsViewSetting
     ''' groups still apply.
     ''' </summary>
     Public Sub SetAllViewItems(ByVal AllViewSetting As String)
-        Dim aries() As String = Split(AllViewSetting, "|")
+        Dim strGroups() As String = Split(AllViewSetting, "|")
 
-        If aries.Length <> 3 Then Exit Sub
+        If strGroups.Length <> 3 Then Exit Sub
 
-        If aries(0).Length = mbResultViewItems.Length Then
+        If strGroups(0).Length = mbResultViewItems.Length Then
             For i As Integer = 0 To mbResultViewItems.Length - 1
                 ' Only "1" reads as true; any other character reads as false.
-                mbResultViewItems(i) = StrToBool(aries(0).Substring(i, 1))
+                mbResultViewItems(i) = StrToBool(strGroups(0).Substring(i, 1))
             Next
         End If
-        If aries(1).Length = mbContViewItems.Length Then
+        If strGroups(1).Length = mbContViewItems.Length Then
             For i As Integer = 0 To mbContViewItems.Length - 1
-                mbContViewItems(i) = StrToBool(aries(1).Substring(i, 1))
+                mbContViewItems(i) = StrToBool(strGroups(1).Substring(i, 1))
             Next
         End If
-        If aries(2).Length = mbUserMemoViewItems.Length Then
+        If strGroups(2).Length = mbUserMemoViewItems.Length Then
             For i As Integer = 0 To mbUserMemoViewItems.Length - 1
-                mbUserMemoViewItems(i) = StrToBool(aries(2).Substring(i, 1))
+                mbUserMemoViewItems(i) = StrToBool(strGroups(2).Substring(i, 1))
             Next
         End If
     End Sub

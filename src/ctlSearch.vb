@@ -246,7 +246,7 @@ Partial Public Class ctlSearch
 
         Dim objPubYear As clsPubYear
         Dim objPubMonth As clsPubMonth
-        Dim strStartPoint As String
+        Dim strYearMonth As String
 
         mCalenderInfo(1).YearIndexFrom = 1
         mCalenderInfo(1).MonthIndexFrom = 1
@@ -259,8 +259,8 @@ Partial Public Class ctlSearch
                 objPubMonth = DirectCast(objPubYear.PubMonths(j), clsPubMonth)
                 ' Zero-padded yyyymm strings compare in date order, e.g. 1926/12 gives "192612" <
                 ' "192701".
-                strStartPoint = Format(objPubYear.PubYear, "0000") & Format(objPubMonth.PubMonth, "00")
-                If strStartPoint <= "192701" Then
+                strYearMonth = Format(objPubYear.PubYear, "0000") & Format(objPubMonth.PubMonth, "00")
+                If strYearMonth <= "192701" Then
                     mCalenderInfo(1).YearIndexTo = i
                     mCalenderInfo(1).MonthIndexTo = j
                     Exit Sub
@@ -277,7 +277,7 @@ Partial Public Class ctlSearch
 
         Dim objPubYear As clsPubYear
         Dim objPubMonth As clsPubMonth
-        Dim strStartPoint As String
+        Dim strYearMonth As String
 
         mCalenderInfo(2).YearIndexTo = mCalenderInfo(0).YearIndexTo
         mCalenderInfo(2).MonthIndexTo = mCalenderInfo(0).MonthIndexTo
@@ -288,8 +288,8 @@ Partial Public Class ctlSearch
             objPubYear = DirectCast(mcolPubYears(i), clsPubYear)
             For j = 1 To objPubYear.PubMonths.Count
                 objPubMonth = DirectCast(objPubYear.PubMonths(j), clsPubMonth)
-                strStartPoint = Format(objPubYear.PubYear, "0000") & Format(objPubMonth.PubMonth, "00")
-                If strStartPoint >= "192612" Then
+                strYearMonth = Format(objPubYear.PubYear, "0000") & Format(objPubMonth.PubMonth, "00")
+                If strYearMonth >= "192612" Then
                     mCalenderInfo(2).YearIndexFrom = i
                     mCalenderInfo(2).MonthIndexFrom = j
                     Exit Sub
@@ -441,7 +441,7 @@ Partial Public Class ctlSearch
     Private Sub SetPubMonth(ByVal Index As Integer, ByVal CalenderIndex As Integer, ByVal YearIndex As Integer)
 
         Dim i As Integer
-        Dim intFromTimes(1) As Integer
+        Dim intMonthIndexRange(1) As Integer
 
         Dim objPubMonth As clsPubMonth
         Dim objPubYear As clsPubYear
@@ -456,17 +456,17 @@ Partial Public Class ctlSearch
         ' single year, Case 0 matches first and MonthIndexTo is not applied.
         Select Case YearIndex
             Case 0
-                intFromTimes(0) = (mCalenderInfo(CalenderIndex).MonthIndexFrom)
-                intFromTimes(1) = objPubYear.PubMonths.Count
+                intMonthIndexRange(0) = mCalenderInfo(CalenderIndex).MonthIndexFrom
+                intMonthIndexRange(1) = objPubYear.PubMonths.Count
             Case cmbPubYear(Index).Items.Count - 1
-                intFromTimes(0) = 1
-                intFromTimes(1) = mCalenderInfo(CalenderIndex).MonthIndexTo
+                intMonthIndexRange(0) = 1
+                intMonthIndexRange(1) = mCalenderInfo(CalenderIndex).MonthIndexTo
             Case Else
-                intFromTimes(0) = 1
-                intFromTimes(1) = objPubYear.PubMonths.Count
+                intMonthIndexRange(0) = 1
+                intMonthIndexRange(1) = objPubYear.PubMonths.Count
         End Select
 
-        For i = intFromTimes(0) To intFromTimes(1)
+        For i = intMonthIndexRange(0) To intMonthIndexRange(1)
             objPubMonth = DirectCast(objPubYear.PubMonths(i), clsPubMonth)
             cmbPubMonth(Index).Items.Add(CStr(objPubMonth.PubMonth))
         Next

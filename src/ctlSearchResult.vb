@@ -412,25 +412,25 @@ Public Class ctlSearchResult
     Private mintRecCountInPage As Integer
     Private Sub ShowContsOnGrid(ByVal ContTopicNoArray() As Integer, ByVal grd As C1.Win.C1FlexGrid.C1FlexGrid, ByVal Page As Integer)
         Dim intCol As Integer
-        Dim intInput(1) As Integer
+        Dim intIndexRange(1) As Integer
 
         ' Page 0 loads the whole array. Any other page loads a window of mintRecCountInPage
         ' entries, cut off at the end of the array. For example, 100 per page and 250 hits gives
         ' page 3 the indexes 200 to 249.
         If Page = 0 Then
-            intInput(0) = 0
-            intInput(1) = ContTopicNoArray.Length - 1
+            intIndexRange(0) = 0
+            intIndexRange(1) = ContTopicNoArray.Length - 1
         Else
-            intInput(0) = mintRecCountInPage * (Page - 1)
-            intInput(1) = intInput(0) + mintRecCountInPage - 1
-            If intInput(1) > ContTopicNoArray.Length - 1 Then
-                intInput(1) = ContTopicNoArray.Length - 1
+            intIndexRange(0) = mintRecCountInPage * (Page - 1)
+            intIndexRange(1) = intIndexRange(0) + mintRecCountInPage - 1
+            If intIndexRange(1) > ContTopicNoArray.Length - 1 Then
+                intIndexRange(1) = ContTopicNoArray.Length - 1
             End If
         End If
 
         ' mcolResults holds only the current page, keyed by the content ID stored in each row's
         ' UserData.
-        mcolResults = Everest.GetContsByContTopicNoArray(ContTopicNoArray, intInput)
+        mcolResults = Everest.GetContsByContTopicNoArray(ContTopicNoArray, intIndexRange)
         mintCurResultPage = Page
         mobjGrid.ShowContsOnMainSearchResult(grdSearchResult, mcolResults)
 

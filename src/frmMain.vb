@@ -1,5 +1,3 @@
-Imports C1.Win.C1FlexGrid
-
 Public Class frmMain
 
     Public Sub New()
@@ -10,7 +8,7 @@ Public Class frmMain
     End Sub
 
 #Region " Member Variables "
-    Private SPLASH_DISPLAY_TIME As Integer = 3
+    Private Const SPLASH_DISPLAY_TIME As Integer = 3
 
 #End Region
 

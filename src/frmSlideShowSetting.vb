@@ -69,10 +69,10 @@ Public Class frmSlideShowSetting
             Return -1
         End If
 
-        Dim MSgTitle As String = "スライドショー設定時間"
+        Dim MsgTitle As String = "スライドショー設定時間"
         Dim MsgText As String = "1から10までの数値を入力してください。"
         If Not IsNumeric(str) Then
-            MsgBox(MsgText, MsgBoxStyle.OkOnly + MsgBoxStyle.Exclamation, MSgTitle)
+            MsgBox(MsgText, MsgBoxStyle.OkOnly + MsgBoxStyle.Exclamation, MsgTitle)
             Return -1
         End If
 
@@ -81,7 +81,7 @@ Public Class frmSlideShowSetting
 
         blnOk = (lngIntVal >= 1) And (lngIntVal <= 10)
         If Not blnOk Then
-            MsgBox(MsgText, MsgBoxStyle.OkOnly + MsgBoxStyle.Exclamation, MSgTitle)
+            MsgBox(MsgText, MsgBoxStyle.OkOnly + MsgBoxStyle.Exclamation, MsgTitle)
             Return -1
         End If
 

@@ -32,7 +32,7 @@ Public Class frmUserMemoContSelect
             .Item(0, 1) = "執筆者・広告主"
             .Item(0, 2) = "種別"
             .Item(0, 3) = "目次区分"
-            ' With the designer width of 648: 259, 259 and 64 pixels.
+            ' With the designer width of 648: 259, 259 and 65 pixels.
             .Cols(0).Width = CInt(.Width * 0.4)
             .Cols(1).Width = CInt(.Width * 0.4)
             .Cols(2).Width = CInt(.Width * 0.1)

@@ -1,4 +1,4 @@
-' The free-word search job: the criteria of ctlSearch, frmMain's search through Everest, the
+' Free-word search: the criteria of ctlSearch, frmMain's search through Everest, the
 ' results in ctlSearchResult, and a result's page opened in the image window.
 Public Class SearchTests
 

@@ -1,4 +1,4 @@
-' The start job: InitializeApp and frmMain as Sub Main joins them.
+' Start: InitializeApp and frmMain as Sub Main joins them.
 Public Class StartTests
 
     <Fact>
